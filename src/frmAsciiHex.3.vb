@@ -2,17 +2,6 @@ Partial Public Class frmAsciiHex
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Marks a BufferApp entry that nothing has filled. Stored bytes are 0 to 255, so FFFFh never
-    ''' collides with real data.
-    ''' </summary>
-    Private Const IHC_n64K As Integer = &HFFFF
-    ''' <summary>
-    ''' Sizes above this value, that is from 100000h (1M bytes), are shown in M rather than K by
-    ''' ICH_sByteSizeInDec.
-    ''' </summary>
-    Private Const IHC_n1KK As Integer = &HFFFFF
-
-    ''' <summary>
     ''' Splits BufferApp between AddrStart and AddrEnd into runs that contain no IHC_n64K entry.
     ''' Each run is listed, added to both segment lists and written with CreateSegmentDataFile,
     ''' using full addresses with the page byte put back. The run ending at AddrEnd is always

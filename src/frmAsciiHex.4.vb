@@ -17,8 +17,6 @@ Partial Public Class frmAsciiHex
 
 #Region " Functional Subs or Functions "
 
-    Const IHC_n64K As Integer = &HFFFF, IHC_nPageIdxMasked As Integer = &HFF000000
-
     ''' <summary>
     ''' Writes the checked segments' temp files as Intel HEX: an optional type 05 start record, a
     ''' type 04 for page 0, data records with a type 04 whenever the upper 16 address bits change,

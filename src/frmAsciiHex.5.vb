@@ -5,8 +5,6 @@ Imports System.IO
 Partial Public Class frmAsciiHex
 	  Inherits System.Windows.Forms.Form
 	
-	Const IHC_n64K As Integer = &HFFFF
-	
 	Private Function FEM_sBuildFileDescription(sFn As String) As String
 		Dim FD As String
 		Dim l, i, sChr As Short

@@ -3,8 +3,6 @@ Imports System.IO
 Partial Public Class frmAsciiHex
     Inherits System.Windows.Forms.Form
 
-    Dim SegmentationCurrentAddrEnd As Long
-
     Private Sub OutputBINDataToFile()
         Dim boEndOfData, boFirstData As Boolean
         boFirstData = False

@@ -12,6 +12,10 @@ Partial Public Class frmAsciiHex
 	'XXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXX Start Of 68HC11 CPU Bounday XXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXX
 	'////////////////////////////////////////////////////////////////////////////////////////////
 
+	''' <summary>
+	''' Marks a BufferApp entry that nothing has filled. Stored bytes are 0 to 255, so FFFFh never
+	''' collides with real data.
+	''' </summary>
 	Private Const IHC_n64K As Integer = 65535 '0000FFFFH
 	''' <summary>
 	''' Each limit is the last address of its size, so it equals the size minus one. 96K is 98304
@@ -22,6 +26,10 @@ Partial Public Class frmAsciiHex
 	Private Const IHC_n128K As Integer = 131071 '0001 FFFFH
 	Private Const IHC_n256K As Integer = 262143 '0003 FFFFH
 	Private Const IHC_n512K As Integer = 524287 '0007 FFFFH
+	''' <summary>
+	''' Sizes above this value, that is from 100000h (1M bytes), are shown in M rather than K by
+	''' ICH_sByteSizeInDec.
+	''' </summary>
 	Private Const IHC_n1KK As Integer = 1048575 '000F FFFFH
 	Private Const IHC_nE1Offset As Integer = &H200 '512  0000 0200H,  E1 Registers offset
 
