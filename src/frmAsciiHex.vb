@@ -200,4 +200,15 @@ Partial Public Class frmAsciiHex
 		' closes, and the program then ends.
 		System.Windows.Forms.Application.Run(My.Forms.frmAsciiHex)
 	End Sub
+
+	Private Sub frmAsciiHex_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+		' The segment files and DataForChksumsCalc.tmp go into a folder of the program's own.
+		TempFolder = IO.Path.Combine(IO.Path.GetTempPath(), "HexASCII")
+		IO.Directory.CreateDirectory(TempFolder)
+		WorkAppDir = CurDir()
+	End Sub
+
+	Private Sub BtnQuit_Click(sender As Object, e As EventArgs) Handles BtnQuit.Click
+		Me.Close()
+	End Sub
 End Class
