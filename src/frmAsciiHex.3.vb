@@ -428,6 +428,7 @@ Partial Public Class frmAsciiHex
                         P = P And 255
                         If P = PageIdx Then
                             D = IHC_iHexStrBaseAddr + IHC_iHexStrAddr ' D is plus up from IHC_iHexStrAddr
+                            UpdateHexFileSegmentAddr(Hex(D), IHC_iHexStrData(0))
                             ' In-page address of the record's last byte. With 16 in
                             ' IHC_iHexStrData(0), a record at FFFFF0h ends at FFFFFFh and is
                             ' accepted. At FFFFF1h it would end at 1000000h and be rejected before

@@ -739,8 +739,8 @@ Partial Public Class frmAsciiHex
 #End Region
 
     ''' <summary>
-    ''' Returns the text after the last backslash, or the whole string if there is none. iTmp is
-    ''' Short, so a name over 32767 characters overflows.
+    ''' Returns the text after the last folder separator of the host (a backslash on Windows), or
+    ''' the whole string if there is none. iTmp is Short, so a name over 32767 characters overflows.
     ''' </summary>
     Private Function FEM_sExtractFileName(ByVal sFN As String) As String
 
@@ -749,7 +749,7 @@ Partial Public Class frmAsciiHex
         iTmp = Len(sFN)
         While (iTmp >= 1)
             sTmp = Mid(sFN, iTmp, 1)
-            If (sTmp = "\") Then
+            If (sTmp = Path.DirectorySeparatorChar) Then
                 Exit While
             End If
             iTmp = iTmp - 1

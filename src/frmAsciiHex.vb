@@ -211,4 +211,61 @@ Partial Public Class frmAsciiHex
 	Private Sub BtnQuit_Click(sender As Object, e As EventArgs) Handles BtnQuit.Click
 		Me.Close()
 	End Sub
+
+	''' <summary>
+	''' Loads an S19 or Intel Hex file page by page (16M each) and lists its segments in both lists,
+	''' in linear memory order or in the file's own order.
+	''' </summary>
+	Private Sub cmdLoadAppHexCode_Click(sender As Object, e As EventArgs) Handles cmdLoadAppHexCode.Click
+		Dim FnStr As String, RdErr As String = ""
+		Dim PageIdx As Integer, LoadAddrLo As Integer = -1
+		If rbLoadOptS19.Checked Then
+			mFA_sDialogTitle = "Load S19 File"
+			mFA_sDialogFilter = "S-Record (*.S19)|*.S19|All Files|*.*"
+		Else
+			mFA_sDialogTitle = "Load Intel Hex File"
+			mFA_sDialogFilter = "Intel Hex (*.Hex)|*.Hex|All Files|*.*"
+		End If
+		mFA_sDialogInitDirectory = WorkAppDir
+		mFA_sDialogDefaultFileName = ""
+		FnStr = mFA_sGetFileName(OpenFileDialog1)
+		If FnStr = "" Then Exit Sub
+
+		FN_Load = FEM_sExtractFileName(FnStr)
+		WorkAppDir = Mid(FnStr, 1, Len(FnStr) - Len(FN_Load) - 1)
+		chklistboxSegS19.Items.Clear()
+		chklistboxSegBIN.Items.Clear()
+		SegNo = 0
+		InitSegmentationByFileData()
+		' CreateSegmentDataFile opens with CreateNew, so the files of an earlier load go first.
+		For Each SegFile As String In IO.Directory.GetFiles(TempFolder, "S*")
+			IO.File.Delete(SegFile)
+		Next
+		IHC_iProgramAddrHi = 0
+		DisplayStr("导入 Load: " & FnStr)
+
+		If rbLoadOptS19.Checked Then ICH_vCheckValidPageS19(FnStr) Else ICH_vCheckValidPageHex(FnStr)
+		For PageIdx = 0 To 255
+			If ValidPageIdx(PageIdx) Then
+				' Each page is read on its own, so its lowest address starts as not yet set and no
+				' segment of the file order stays open from the page before.
+				IHC_iProgramAddrLo = -1
+				SegmentationCurrentAddrStart = &HFFFFFFFFF
+				SegmentationCurrentAddrEnd = &HFFFFFFFFF
+				IHC_vInitBuffApp()
+				If rbLoadOptS19.Checked Then
+					IHC_vReadS19Data(FnStr, RdErr, PageIdx)
+				Else
+					IHC_vReadHexData(FnStr, RdErr, PageIdx)
+				End If
+				If RdErr <> "" Then Exit Sub
+				If LoadAddrLo = -1 Then LoadAddrLo = IHC_iProgramAddrLo
+				If optPerMemoryOrder.Checked Then ICH_vCheckSegmentBlocks(IHC_iProgramAddrLo, IHC_iProgramAddrHi)
+			End If
+		Next
+		If optPerHexFileOrder.Checked Then UseSegmentByDataFileOrder()
+		IHC_iProgramAddrLo = LoadAddrLo
+		txtStartAddr.Text = Hex(IHC_iProgramAddrLo)
+		txtEndAddr.Text = Hex(IHC_iProgramAddrHi)
+	End Sub
 End Class
