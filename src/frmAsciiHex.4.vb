@@ -114,6 +114,7 @@ Partial Public Class frmAsciiHex
         If SaveFileDialog1.ShowDialog() = DialogResult.OK Then
 
             sHdr = SaveFileDialog1.FileName
+            FN_CrlWrite = sHdr & ".crl"
             i = Len(sHdr) - 12
 
             ' Opening in Output mode and closing again creates or empties the file. Binary mode
@@ -393,6 +394,7 @@ Partial Public Class frmAsciiHex
         If SaveFileDialog1.ShowDialog() = DialogResult.OK Then
 
             sDLFN = SaveFileDialog1.FileName
+            FN_CrlWrite = sDLFN & ".crl"
             i = Len(sDLFN) - 12
 
             If (chkboxSplitFileOut.Checked) Then

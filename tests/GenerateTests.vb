@@ -1,0 +1,76 @@
+Imports Xunit
+
+Public Class GenerateTests
+    ''' <summary>Loads a copy of a data file from a new folder, with a .crl file beside it.</summary>
+    Private Shared Function LoadCopy(f As Global.HexASCII.frmAsciiHex, name As String) As String
+        Dim dir = NewFolder()
+        IO.File.Copy(IO.Path.Combine(DataDir, name), IO.Path.Combine(dir, name))
+        IO.File.WriteAllText(IO.Path.Combine(dir, name & ".crl"), "crl of " & name)
+        f.rbLoadOptIntelHex.Checked = name.EndsWith(".hex")
+        f.rbLoadOptS19.Checked = Not f.rbLoadOptIntelHex.Checked
+        Click(f.cmdLoadAppHexCode, IO.Path.Combine(dir, name))
+        Return dir
+    End Function
+
+    Private Shared Function SegmentBytes(f As Global.HexASCII.frmAsciiHex) As String()
+        Return IO.Directory.GetFiles(f.TempFolder, "S*").OrderBy(Function(p) p).Select(Function(p) IO.Path.GetFileName(p) & "=" & BitConverter.ToString(IO.File.ReadAllBytes(p))).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub S19HoldsHeaderCheckedSegmentsCountAndStartAddress()
+        Dim f = StartForm()
+        Dim dir = LoadCopy(f, "app.s19")
+        f.chklistboxSegS19.SetItemChecked(0, True)
+        f.chklistboxSegS19.SetItemChecked(2, True)
+        f.txtBoxS19Header.Text = "项目 Proj"
+        f.opt24Byte.Checked = True
+        Dim outFile = IO.Path.Combine(dir, "out.s19")
+        Click(f.cmdGenS19HexFile, outFile)
+
+        Assert.Equal({"S00C0000CFEEC4BF2050726F6AF8",
+                      "S11B1000000102030405060708090A0B0C0D0E0F1011121314151617C0",
+                      "S10B101818191A1B1C1D1E1FF0",
+                      "S10C3000313233343536373839E6",
+                      "S5030003F9",
+                      "S9031000EC"}, IO.File.ReadAllLines(outFile))
+        Assert.Equal("crl of app.s19", IO.File.ReadAllText(outFile & ".crl"))
+
+        ' Loaded back, the two segments come out with the same bytes.
+        Dim kept = SegmentBytes(f).Where(Function(s) Not s.Contains("00002000")).ToArray()
+        Click(f.cmdLoadAppHexCode, outFile)
+        Assert.Equal({"Seg  0: 00001000h - 0000101Fh; Size:0020h", "Seg  1: 00003000h - 00003008h; Size:0009h"}, Items(f.chklistboxSegS19))
+        Assert.Equal(kept.Select(Function(s) s.Substring(s.IndexOf(" "c))), SegmentBytes(f).Select(Function(s) s.Substring(s.IndexOf(" "c))))
+    End Sub
+
+    <Fact>
+    Public Sub IntelHexHas04And05RecordsAnd32BytesPerRecord()
+        Dim f = StartForm()
+        Dim dir = LoadCopy(f, "app.hex")
+        Dim before = SegmentBytes(f)
+        f.chklistboxSegS19.SetItemChecked(0, True)
+        f.chklistboxSegS19.SetItemChecked(1, True)
+        f.opt32Byte.Checked = True
+        Dim outFile = IO.Path.Combine(dir, "out.hex")
+        Click(f.cmdGenIntelHexFile, outFile)
+
+        Assert.Equal({":0400000500010000F6",
+                      ":020000040000FA",
+                      ":020000040001F9",
+                      ":20000000000102030405060708090A0B0C0D0E0F101112131415161718191A1B1C1D1E1FF0",
+                      ":0401000040414243F5",
+                      ":00000001FF",
+                      ""}, IO.File.ReadAllLines(outFile))
+        Assert.Equal("crl of app.hex", IO.File.ReadAllText(outFile & ".crl"))
+
+        Click(f.cmdLoadAppHexCode, outFile)
+        Assert.Equal({"Seg  0: 00010000h - 0001001Fh; Size:0020h", "Seg  1: 00010100h - 00010103h; Size:0004h"}, Items(f.chklistboxSegS19))
+        Assert.Equal(before, SegmentBytes(f))
+    End Sub
+
+    <Fact>
+    Public Sub GeneratingWithNoFileLoadedShowsTheProgramsMessage()
+        Dim f = StartForm()
+        Assert.Contains(Click(f.cmdGenS19HexFile), Function(t) t IsNot Nothing AndAlso t.Contains("Please Load the S19/Hex data file !"))
+        Assert.Contains(Click(f.cmdGenIntelHexFile), Function(t) t IsNot Nothing AndAlso t.Contains("Please select segment(s) !"))
+    End Sub
+End Class
