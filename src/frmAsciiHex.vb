@@ -69,7 +69,7 @@ Partial Public Class frmAsciiHex
 
 	' output Format file
 	Private BINFmtDir As String
-	Private FN_BINFmt As String
+	Private FN_BINFmt As String = ""
 	' output hex file
 	Private BINDir As String '      working directory
 	Private FN_BIN As String ' BIN file name
