@@ -7,7 +7,7 @@ Partial Class frmAsciiHex
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container
-        Dim ListViewItem1 As System.Windows.Forms.ListViewItem = New System.Windows.Forms.ListViewItem(New String() {"DCID", "123"}, -1)
+        Dim ListViewItem1 As System.Windows.Forms.ListViewItem = New System.Windows.Forms.ListViewItem(New String() {"DCID", "123", ""}, -1)
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmAsciiHex))
         Me.OpenFileDialog1 = New System.Windows.Forms.OpenFileDialog
         Me.cmdLoadAppHexCode = New System.Windows.Forms.Button

@@ -135,7 +135,7 @@ Partial Public Class frmAsciiHex
 		' Loading replaces the current layout rather than appending to it.
 		BinHeaderClearAll()
 		FN_BINFmt = ItemStr
-		SlashPos = FN_BINFmt.LastIndexOf("\")
+		SlashPos = FN_BINFmt.LastIndexOf(Path.DirectorySeparatorChar)
 		BINFmtDir = Trim(Microsoft.VisualBasic.Left(FN_BINFmt, SlashPos))
 		sReader = New StreamReader(FN_BINFmt)
 		Do While Not sReader.EndOfStream

@@ -119,7 +119,7 @@ Partial Public Class frmAsciiHex
         End If
         S_Temp = SaveFileDialog1.FileName
         ' For "C:\out\app.bin", i = 7, BINDir = "C:\out" and FN_BIN = "app.bin".
-        i = S_Temp.LastIndexOf("\") + 1
+        i = S_Temp.LastIndexOf(Path.DirectorySeparatorChar) + 1
         If i >= 0 Then
             BINDir = Trim(Mid(S_Temp, 1, i - 1))
             FN_BIN = Trim(Microsoft.VisualBasic.Right(S_Temp, Len(S_Temp) - i))
