@@ -242,7 +242,6 @@ Partial Public Class frmAsciiHex
 			IO.File.Delete(SegFile)
 		Next
 		IHC_iProgramAddrHi = 0
-		DisplayStr("导入 Load: " & FnStr)
 
 		If rbLoadOptS19.Checked Then ICH_vCheckValidPageS19(FnStr) Else ICH_vCheckValidPageHex(FnStr)
 		For PageIdx = 0 To 255
