@@ -16,7 +16,7 @@ Public Class BinTests
     End Function
 
     Private Shared Function LoadApp(f As frmAsciiHex) As frmAsciiHex
-        Click(f.cmdLoadAppHexCode, IO.Path.Combine(DataDir, "app.s19"))
+        Load(f, IO.Path.Combine(DataDir, "app.s19"))
         f.TabControl1.SelectedTab = f.TabPage2
         Return f
     End Function

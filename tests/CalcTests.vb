@@ -6,7 +6,7 @@ Imports HexASCII
 Public Class CalcTests
     Private Shared Function LoadCheckInput() As frmAsciiHex
         Dim f = StartForm()
-        Click(f.cmdLoadAppHexCode, IO.Path.Combine(DataDir, "app.s19"))
+        Load(f, IO.Path.Combine(DataDir, "app.s19"))
         f.chklistboxSegBIN.SetItemChecked(2, True)
         f.TabControl1.SelectedTab = f.TabPage2
         f.optCheckSums.Checked = True

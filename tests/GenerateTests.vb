@@ -6,9 +6,7 @@ Public Class GenerateTests
         Dim dir = NewFolder()
         IO.File.Copy(IO.Path.Combine(DataDir, name), IO.Path.Combine(dir, name))
         IO.File.WriteAllText(IO.Path.Combine(dir, name & ".crl"), "crl of " & name)
-        f.rbLoadOptIntelHex.Checked = name.EndsWith(".hex")
-        f.rbLoadOptS19.Checked = Not f.rbLoadOptIntelHex.Checked
-        Click(f.cmdLoadAppHexCode, IO.Path.Combine(dir, name))
+        Load(f, IO.Path.Combine(dir, name))
         Return dir
     End Function
 

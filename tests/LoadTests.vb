@@ -2,8 +2,7 @@ Imports Xunit
 
 Public Class LoadTests
     Private Shared Function Load(f As Global.HexASCII.frmAsciiHex, name As String) As Collections.Generic.List(Of String)
-        If name.EndsWith(".hex") Then f.rbLoadOptIntelHex.Checked = True Else f.rbLoadOptS19.Checked = True
-        Return Click(f.cmdLoadAppHexCode, IO.Path.Combine(DataDir, name))
+        Return Ui.Load(f, IO.Path.Combine(DataDir, name))
     End Function
 
     <Fact>

@@ -62,6 +62,12 @@ Module Ui
         Next
     End Sub
 
+    ''' <summary>Loads the file through Load Data, as S19 or as Intel Hex by its extension.</summary>
+    Function Load(f As frmAsciiHex, path As String) As List(Of String)
+        If path.EndsWith(".hex") Then f.rbLoadOptIntelHex.Checked = True Else f.rbLoadOptS19.Checked = True
+        Return Click(f.cmdLoadAppHexCode, path)
+    End Function
+
     Function Items(list As CheckedListBox) As String()
         Return list.Items.Cast(Of Object).Select(Function(o) o.ToString()).ToArray()
     End Function
