@@ -221,10 +221,10 @@ Partial Public Class frmAsciiHex
                         For D = 1 To Len(S19Data) Step 2
                             Tstr4 = Mid(S19Data, D, 2)
                             C = Convert.ToInt32(Tstr4, 16)
-                            If C < 32 Or C > 127 Then
+                            If C < 32 Then
                                 Err += "?"
                             Else
-                                Err += Chr(C)
+                                Err += ChrW(C)
                             End If
                         Next D
                         Err = ConvertAsciiToUnicodeGB2312(Err)
@@ -516,13 +516,13 @@ Partial Public Class frmAsciiHex
         L = Len(sT)
         T = ""
         Do While i <= L
-            n = Asc(Mid(sT, i, 1))
+            n = AscW(Mid(sT, i, 1))
             bt = n And 255
             If bt And 128 Then
                 B(0) = bt
                 i += 1
                 If i <= L Then
-                    n = Asc(Mid(sT, i, 1))
+                    n = AscW(Mid(sT, i, 1))
                     bt = n And 255
                     B(1) = bt
                     T = T + enc.GetString(B)

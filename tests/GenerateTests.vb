@@ -37,6 +37,7 @@ Public Class GenerateTests
         Dim kept = SegmentBytes(f).Where(Function(s) Not s.Contains("00002000")).ToArray()
         Click(f.cmdLoadAppHexCode, outFile)
         Assert.Equal({"Seg  0: 00001000h - 0000101Fh; Size:0020h", "Seg  1: 00003000h - 00003008h; Size:0009h"}, Items(f.chklistboxSegS19))
+        Assert.Equal("项目 Proj", f.txtBoxS19Header.Text)
         Assert.Equal(kept.Select(Function(s) s.Substring(s.IndexOf(" "c))), SegmentBytes(f).Select(Function(s) s.Substring(s.IndexOf(" "c))))
     End Sub
 

@@ -20,6 +20,21 @@ Public Class LoadTests
         Assert.Contains("Seg  2: 00003000h - 00003008h; Size:0009h (9)", Screen().Text)
     End Sub
 
+    <Theory>
+    <InlineData("en-US")>
+    <InlineData("zh-CN")>
+    Public Sub GB2312HeaderLoadsAsItsCharactersWhateverTheCulture(culture As String)
+        Dim before = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(culture)
+        Try
+            Dim f = StartForm()
+            Load(f, "gb.s19")
+            Assert.Equal("中文ABC", f.txtBoxS19Header.Text)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = before
+        End Try
+    End Sub
+
     <Fact>
     Public Sub S19PerFileSequenceKeepsTheRecordsOrderAndSizeCountFromZero()
         Dim f = StartForm()
