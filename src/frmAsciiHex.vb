@@ -259,7 +259,7 @@ Partial Public Class frmAsciiHex
 				End If
 				If RdErr <> "" Then Exit Sub
 				If LoadAddrLo = -1 Then LoadAddrLo = IHC_iProgramAddrLo
-				If optPerMemoryOrder.Checked Then ICH_vCheckSegmentBlocks(IHC_iProgramAddrLo, IHC_iProgramAddrHi)
+				If optPerMemoryOrder.Checked AndAlso IHC_iProgramAddrLo <> -1 Then ICH_vCheckSegmentBlocks(IHC_iProgramAddrLo, IHC_iProgramAddrHi)
 			End If
 		Next
 		If optPerHexFileOrder.Checked Then UseSegmentByDataFileOrder()

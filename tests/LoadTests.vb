@@ -87,6 +87,15 @@ Public Class LoadTests
     End Sub
 
     <Fact>
+    Public Sub IntelHexPageWithNoDataListsNoSegment()
+        Dim f = StartForm()
+        Load(f, "high.hex")
+        Assert.Equal({"Seg  0: 01000200h - 01000207h; Size:0008h"}, Items(f.chklistboxSegS19))
+        Assert.Equal(Items(f.chklistboxSegS19), Items(f.chklistboxSegBIN))
+        Assert.Equal("1000200", f.txtStartAddr.Text)
+    End Sub
+
+    <Fact>
     Public Sub BadChecksumStopsWithTheProgramsMessage()
         Dim f = StartForm()
         Dim texts = Load(f, "bad.s19")
