@@ -414,7 +414,7 @@ Partial Public Class frmAsciiHex
                         iS19EndAddr = iEndAddr
                     End If
                     sExt1 = Space(1) & Trim(Str(iFileIndx)) & "-" & Trim(Str(iTotalFiles)) & ".s19"
-                    sNewFN = sDLFN.Replace(".s19", sExt1)
+                    sNewFN = Replace(sDLFN, ".s19", sExt1, Compare:=CompareMethod.Text)
                     FEM_vOutputS19Str(sNewFN, sTmp, iS19StartAddr, iS19EndAddr)
                     iS19StartAddr += iBlkSize
                     iFileIndx += 1
@@ -431,8 +431,8 @@ Partial Public Class frmAsciiHex
     End Sub    'IHC_vGenerateSeqS19Hex
 
     ''' <summary>
-    ''' Writes one S-record file: the S0 header, data records from every checked segment's temp
-    ''' file, the S5/S6 count, then an optional S7/S8/S9 start record.
+    ''' Writes one S-record file: the S0 header, data records of StartAddr..EndAddr from the checked
+    ''' segments' temp files, the S5/S6 count, then an optional S7/S8/S9 start record.
     ''' </summary>
     Private Sub FEM_vOutputS19Str(ByVal sFN As String, ByVal sS19Hd As String, ByVal StartAddr As Integer, ByVal EndAddr As Integer)
 
@@ -444,7 +444,7 @@ Partial Public Class frmAsciiHex
         Dim sTmp1 As String, sData As String, iSegStartIndx As Integer, sTmp2 As String
         Dim sSegStartAddr As String, sSegEndAddr As String
         Dim iS19RecCnt As Integer, iS19TotalSize As Integer, iS19CSum As Integer
-        Dim iByteArray() As Byte
+        Dim iByteArray() As Byte, lSegLo As Long, lSkip As Long, lLeft As Long
 
         iStartAddr = StartAddr
         iEndAddr = EndAddr
@@ -523,6 +523,12 @@ Partial Public Class frmAsciiHex
 
             iStartAddr = iSegAddrs(i, 0)
             iEndAddr = iSegAddrs(i, 1)
+            ' Only the segment's bytes inside StartAddr..EndAddr are written, so each part file of a
+            ' split output holds its own range. Addresses are compared as unsigned 32-bit values.
+            lSegLo = Convert.ToInt64(iStartAddr) And IHC_l32bitMasked
+            lSkip = (Convert.ToInt64(StartAddr) And IHC_l32bitMasked) - lSegLo
+            lLeft = (Convert.ToInt64(EndAddr) And IHC_l32bitMasked) - lSegLo + 1
+            If (lLeft <= 0) Or (lSkip > (Convert.ToInt64(iEndAddr) And IHC_l32bitMasked) - lSegLo) Then Continue For
 
             sDLFN = TempFolder & "\S" & Trim(Str(iSegAddrs(i, 3))) & " " & iStartAddr.ToString("X8") & "-" & iEndAddr.ToString("X8")
 
@@ -545,11 +551,15 @@ Partial Public Class frmAsciiHex
 
             SetAttr(sDLFN, vbNormal)
             Dim fs As FileStream = New FileStream(sDLFN, FileMode.Open, FileAccess.Read)
+            If (lSkip > 0) Then
+                fs.Seek(lSkip, SeekOrigin.Begin)
+                iStartAddr = iStartAddr + lSkip
+            End If
             blkWasCompleted = True
             sData = ""
             itmp1 = 0
             iS19CSum = 0
-            While blkWasCompleted
+            While blkWasCompleted And (fs.Position < lLeft)
 
                 sTmp1 = ""
                 Try

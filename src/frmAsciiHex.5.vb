@@ -775,8 +775,8 @@ Partial Public Class frmAsciiHex
 		If S = "" Then
 			Exit Sub
 		End If
-		' "0x" is only stripped when at least two digits follow it.
-		If (Len(S) > 3) Then
+		' "0x" is only stripped when at least one digit follows it.
+		If (Len(S) > 2) Then
 			TempStr = Mid(S, 1, 2)
 			If TempStr = "0X" Then
 				NumBase = "&H"

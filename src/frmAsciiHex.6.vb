@@ -37,14 +37,18 @@ Partial Public Class frmAsciiHex
                 UseAsFileSize = 1024 '1024 byte = 1K
                 tempstr = Mid(tempstr, 1, (Len(tempstr) - 1))
             End If
-            If (UCase(Mid(tempstr, 1, 2)) = "0X") Then
-                tempstr = Mid(tempstr, 3, (Len(tempstr) - 2))
-                ' Text that is empty or not valid in the chosen base makes Convert.ToInt32 throw,
-                ' and nothing in this handler catches it.
-                iSplitBlkSize = Convert.ToInt32(tempstr, 16)
-            Else
-                iSplitBlkSize = Convert.ToInt32(tempstr, 10)
-            End If
+            Try
+                If (UCase(Mid(tempstr, 1, 2)) = "0X") Then
+                    tempstr = Mid(tempstr, 3, (Len(tempstr) - 2))
+                    iSplitBlkSize = Convert.ToInt32(tempstr, 16)
+                Else
+                    iSplitBlkSize = Convert.ToInt32(tempstr, 10)
+                End If
+            Catch ex As Exception
+                ' Text that is empty or not valid in the chosen base keeps the block size as it was.
+                MsgBox("The Split segment file size is not a number!", MsgBoxStyle.Information, "Warning")
+                Exit Sub
+            End Try
 
             iSplitBlkSize = iSplitBlkSize * UseAsFileSize
             ' The cap applies after the K multiplication. For example, "600K" is 614400, which

@@ -72,4 +72,33 @@ Public Class GenerateTests
         Assert.Contains(Click(f.cmdGenS19HexFile), Function(t) t IsNot Nothing AndAlso t.Contains("Please Load the S19/Hex data file !"))
         Assert.Contains(Click(f.cmdGenIntelHexFile), Function(t) t IsNot Nothing AndAlso t.Contains("Please select segment(s) !"))
     End Sub
+
+    <Fact>
+    Public Sub SplitS19OutputGivesEachPartFileItsOwnRange()
+        Dim f = StartForm()
+        f.optBkFillInc.Checked = True
+        f.txtBackFill.Text = "5A"
+        Dim dir = LoadCopy(f, "app.s19")
+        f.chklistboxSegS19.SetItemChecked(0, True)
+        ' A size of its own that is not a number is refused, and the block size stays as it was.
+        f.optBlk4K.Checked = True
+        f.txtboxOptBlkSizeUserDefine.Text = ""
+        Assert.Contains("The Split segment file size is not a number!", Answering(Sub() f.optBlkUserDefine.Checked = True))
+        Assert.Equal(4096, f.optBlkSplitSize)
+        f.chkboxSplitFileOut.Checked = True
+        Click(f.cmdGenS19HexFile, IO.Path.Combine(dir, "OUT.S19"))
+
+        Dim parts = {1, 2, 3}.Select(Function(n) IO.File.ReadAllLines(IO.Path.Combine(dir, $"OUT {n}-3.s19"))).ToArray()
+        Assert.Equal({"S1131000", "S1131FF0", "S5030100FB"}, {parts(0)(1).Substring(0, 8), parts(0)(256).Substring(0, 8), parts(0)(257)})
+        Assert.Equal({"S1132000", "S1132FF0", "S5030100FB"}, {parts(1)(1).Substring(0, 8), parts(1)(256).Substring(0, 8), parts(1)(257)})
+        Assert.Equal({"S10C3000313233343536373839E6", "S5030001FB", "S9031000EC"}, parts(2).Skip(1))
+    End Sub
+
+    <Fact>
+    Public Sub MemoryStartAddressTakesTheHexPrefixBeforeOneDigit()
+        Dim f = StartForm()
+        f.txtBoxMemoryStartAddress.Text = "0x5"
+        Key(f.txtBoxMemoryStartAddress, ChrW(13))
+        Assert.Equal("0005", f.txtStartAddr.Text)
+    End Sub
 End Class

@@ -28,13 +28,18 @@ Module Ui
     ''' is then accepted, or cancelled when accept is False. Returns the texts of the message boxes.
     ''' </summary>
     Function Click(b As Button, Optional fileName As String = Nothing, Optional accept As Boolean = True) As List(Of String)
+        Return Answering(AddressOf b.PerformClick, fileName, accept)
+    End Function
+
+    ''' <summary>Runs the action, answering its dialogs and message boxes as Click does.</summary>
+    Function Answering(action As Action, Optional fileName As String = Nothing, Optional accept As Boolean = True) As List(Of String)
         Dim texts As New List(Of String)
         Dim t As New Timer() With {.Interval = 50}
         Dim answered As New HashSet(Of Form)
         AddHandler t.Tick, Sub() Answer(fileName, accept, texts, answered)
         t.Start()
         Try
-            b.PerformClick()
+            action()
         Finally
             t.Stop()
             t.Dispose()
@@ -76,6 +81,12 @@ Module Ui
     Sub Mouse(c As Control, eventName As String)
         Dim m = GetType(Control).GetMethod("On" & eventName, BindingFlags.NonPublic Or BindingFlags.Instance)
         m.Invoke(c, New Object() {New MouseEventArgs(MouseButtons.Left, 2, 5, 5, 0)})
+    End Sub
+
+    ''' <summary>Raises a key press on a control as a key of the user would.</summary>
+    Sub Key(c As Control, keyChar As Char)
+        Dim m = GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance)
+        m.Invoke(c, New Object() {New KeyPressEventArgs(keyChar)})
     End Sub
 
     Function NewFolder() As String
