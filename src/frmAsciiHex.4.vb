@@ -84,7 +84,7 @@ Partial Public Class frmAsciiHex
             ' rows carry -1 in column 0 and are skipped on output.
             iSegmntCnt = iSegmntCnt + 1
         Next
-        If (iSegmntCnt = 0) Then
+        If (chklistboxSegS19.CheckedItems.Count = 0) Then
             msgStr = " 请点选 Segment  !" & vbCrLf
             msgStr = msgStr & vbCrLf
             msgStr = msgStr & " Please select segment(s) !"
@@ -130,7 +130,15 @@ Partial Public Class frmAsciiHex
                 sTmp1 = Microsoft.VisualBasic.Right(sTmp1, 8)
                 ' Type 05 record: 4 data bytes at address 0000, holding the 32-bit start address.
                 sTmp1 = "04000005" & sTmp1
-                sTmp1 = ":" & FEM_sAddHexByteToString(sTmp1)
+                Try
+                    sTmp1 = ":" & FEM_sAddHexByteToString(sTmp1)
+                Catch ex As Exception
+                    ' A start address that is not hex stops the export, and the output is closed
+                    ' so that the next export can open it.
+                    MsgBox("The start address is not a hex number: " & txtBoxS19StartAddress.Text, MsgBoxStyle.Critical, "Warning 警告")
+                    FileClose()
+                    Exit Sub
+                End Try
                 FilePut(4, sTmp1 & ControlChars.CrLf)
             End If
 
@@ -166,7 +174,7 @@ Partial Public Class frmAsciiHex
                     msgStr = "Cannot find Segment file: " & sDLFN & vbCrLf
                     msgStr = msgStr & "Please rebuild the Segment Data file!" & vbCrLf
                     msgStr = msgStr & "Operation Aborted !" & vbCrLf & vbCrLf
-                    msgStr = "找不到细分文件: " & sDLFN & vbCrLf
+                    msgStr = msgStr & "找不到细分文件: " & sDLFN & vbCrLf
                     msgStr = msgStr & "请重建细分数据文件!" & vbCrLf
                     msgStr = msgStr & "行动取消 !" & vbCrLf
                     MsgBox(msgStr, MsgBoxStyle.Critical, "Warning 警告")
@@ -492,7 +500,7 @@ Partial Public Class frmAsciiHex
             End If
             iSegmntCnt = iSegmntCnt + 1
         Next
-        If (iSegmntCnt = 0) Then
+        If (chklistboxSegS19.CheckedItems.Count = 0) Then
             msgStr = " 请点选 Segment  !" & vbCrLf
             msgStr = msgStr & vbCrLf
             msgStr = msgStr & " Please select segment(s) !"
@@ -537,7 +545,7 @@ Partial Public Class frmAsciiHex
                 msgStr = "Cannot find Segment file: " & sDLFN & vbCrLf
                 msgStr = msgStr & "Please rebuild the Segment Data file!" & vbCrLf
                 msgStr = msgStr & "Operation Aborted !" & vbCrLf & vbCrLf
-                msgStr = "找不到细分文件: " & sDLFN & vbCrLf
+                msgStr = msgStr & "找不到细分文件: " & sDLFN & vbCrLf
                 msgStr = msgStr & "请重建细分数据文件!" & vbCrLf
                 msgStr = msgStr & "行动取消 !" & vbCrLf
                 MsgBox(msgStr, MsgBoxStyle.Critical, "Warning 警告")
@@ -618,7 +626,14 @@ Partial Public Class frmAsciiHex
             If (txtBoxS19StartAddress.Text = "") Then
                 iStartAddr = 0
             Else
-                iStartAddr = Convert.ToInt32(txtBoxS19StartAddress.Text, 16)
+                Try
+                    iStartAddr = Convert.ToInt32(txtBoxS19StartAddress.Text, 16)
+                Catch ex As Exception
+                    ' As in the Intel Hex output, the file is closed before the export stops.
+                    MsgBox("The start address is not a hex number: " & txtBoxS19StartAddress.Text, MsgBoxStyle.Critical, "Warning 警告")
+                    FileClose()
+                    Exit Sub
+                End Try
             End If
             ' The termination record width follows the start address value: S9 up to FFFFh, S8 up
             ' to FFFFFFh, else S7. An empty box gives S9030000FC.

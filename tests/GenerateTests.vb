@@ -67,10 +67,32 @@ Public Class GenerateTests
     End Sub
 
     <Fact>
-    Public Sub GeneratingWithNoFileLoadedShowsTheProgramsMessage()
+    Public Sub GeneratingWithNoFileLoadedOrNoSegmentCheckedShowsTheProgramsMessage()
         Dim f = StartForm()
         Assert.Contains(Click(f.cmdGenS19HexFile), Function(t) t IsNot Nothing AndAlso t.Contains("Please Load the S19/Hex data file !"))
         Assert.Contains(Click(f.cmdGenIntelHexFile), Function(t) t IsNot Nothing AndAlso t.Contains("Please select segment(s) !"))
+
+        Dim dir = LoadCopy(f, "app.s19")
+        For Each b In {f.cmdGenS19HexFile, f.cmdGenIntelHexFile}
+            Dim outFile = IO.Path.Combine(dir, b.Name & If(b Is f.cmdGenS19HexFile, ".S19", ".Hex"))
+            Assert.Contains(Click(b, outFile), Function(t) t IsNot Nothing AndAlso t.Contains("Please select segment(s) !"))
+            Assert.False(IO.File.Exists(outFile))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub StartAddressThatIsNotHexIsRefusedAndTheNextExportWorks()
+        Dim f = StartForm()
+        Dim dir = LoadCopy(f, "app.s19")
+        f.chklistboxSegS19.SetItemChecked(0, True)
+        For Each output In {(f.cmdGenIntelHexFile, "out.hex", ":0400000500001000E7"), (f.cmdGenS19HexFile, "out.s19", "S9031000EC")}
+            Dim outFile = IO.Path.Combine(dir, output.Item2)
+            f.txtBoxS19StartAddress.Text = "10G0"
+            Assert.Contains(Click(output.Item1, outFile), Function(t) t IsNot Nothing AndAlso t.Contains("10G0"))
+            f.txtBoxS19StartAddress.Text = "1000"
+            Click(output.Item1, outFile)
+            Assert.Contains(output.Item3, IO.File.ReadAllLines(outFile))
+        Next
     End Sub
 
     <Fact>
