@@ -196,12 +196,15 @@ Partial Public Class frmAsciiHex
             ' An empty line, such as the one after a final line feed, skips the length check and
             ' matches no case below.
             If MotorolaDataLine <> "" Then
-                C = Convert.ToInt32(S19Cnt, 16)
+                ' A line with anything but hex digits after its type keeps C at -1 and is refused
+                ' below, before any of its fields is converted.
+                C = -1
+                If System.Text.RegularExpressions.Regex.IsMatch(Mid(MotorolaDataLine, 3), "^[0-9A-Fa-f]+$") Then C = Convert.ToInt32(S19Cnt, 16)
                 ' Line length in hex pairs, minus the type and count pairs. An S1 line with count
                 ' 13h (2 address, 16 data and 1 checksum bytes) is 42 characters long, and 42 / 2
                 ' - 2 = 19 = 13h.
                 D = Len(MotorolaDataLine) / 2 - 2
-                If C <> D Then
+                If C <> D Or C = -1 Then
                     Err = "S19 字符串长度错误 Error on S19 string length :" & vbCrLf + "=> " + MotorolaDataLine
                     NotifyInputStringErr(Err)
                     DisplayStr(Err)

@@ -95,12 +95,15 @@ Public Class LoadTests
         Assert.Equal("1000200", f.txtStartAddr.Text)
     End Sub
 
-    <Fact>
-    Public Sub BadChecksumStopsWithTheProgramsMessage()
+    <Theory>
+    <InlineData("bad.s19", "Inorrect Checksums")>
+    <InlineData("badhex.s19", "Error on S19 string length")>
+    Public Sub BadRecordStopsWithTheProgramsMessageAndLeavesTheFileFree(name As String, message As String)
         Dim f = StartForm()
-        Dim texts = Load(f, "bad.s19")
-        Assert.Contains(texts, Function(t) t IsNot Nothing AndAlso t.Contains("Inorrect Checksums"))
+        Dim texts = Load(f, name)
+        Assert.Contains(texts, Function(t) t IsNot Nothing AndAlso t.Contains(message))
         Assert.Empty(f.chklistboxSegS19.Items)
+        IO.File.Open(IO.Path.Combine(DataDir, name), IO.FileMode.Open, IO.FileAccess.ReadWrite, IO.FileShare.None).Dispose()
     End Sub
 
     <Fact>
