@@ -712,7 +712,10 @@ Partial Public Class frmAsciiHex
         BinItemData = txtBINItemData.Text   ' BIN Item data
 
         'Convert the Byte-length into integer
-        BinItemByteLen = Convert.ToInt32("0" & BinItemLen)
+        If Not Integer.TryParse("0" & BinItemLen, BinItemByteLen) Then
+            MsgBox("Please enter the Byte length as a number!", MsgBoxStyle.Critical, "Warning")
+            Exit Sub
+        End If
 
         ' Formating the BIN data base on the option selected
         If (BinItem = "") Then
@@ -854,7 +857,7 @@ Partial Public Class frmAsciiHex
         ' The leading marker written by ItemAdd decides which option is restored: "{" for ASCII,
         ' "@" for the segment fields, "(" for checksums, and anything else for Hex-BCD. ASCII data
         ' keeps its padding spaces here, while checksum data is trimmed.
-        If (Mid(BinItemData, 1, 1) = "{") Then : BinItemData = BinItemData.Replace("{", "") : BinItemData = BinItemData.Replace("}", "")
+        If (Mid(BinItemData, 1, 1) = "{") Then : BinItemData = Mid(BinItemData, 2, Len(BinItemData) - 2)
             optBinAscii.Checked = True
             txtBINItemData.Enabled = True
         ElseIf (Mid(BinItemData, 1, 1) = "@") Then

@@ -16,7 +16,10 @@ Partial Public Class frmAsciiHex
 		sBINData = txtBINItemData.Text
 		' The leading "0" turns an empty box into 0 instead of a conversion error. For example, ""
 		' becomes "0" (0) and "4" becomes "04" (4).
-		BItemByteLen = Convert.ToInt32("0" + sBINBLen)
+		If Not Integer.TryParse("0" + sBINBLen, BItemByteLen) Then
+			MsgBox("Please enter the Byte length as a number!", MsgBoxStyle.Critical, "Warning")
+			Exit Sub
+		End If
 		If BItemName = "" Then
 			MsgBox("Please enter the Item name!", MsgBoxStyle.Critical, "Warning")
 			Exit Sub
@@ -145,10 +148,11 @@ Partial Public Class frmAsciiHex
 				' are skipped.
 				If Mid(ItemStr, 1, 1) = "%" Then
 					BINCfgName = Trim(ItemStr.Split("="c)(0))
-					BINCfgValue = Trim(ItemStr.Split("="c)(1))
-					' A trailing "//" remark is cut off the value, measured from the last "//".
+					BINCfgValue = Trim(ItemStr.Split({"="c}, 2)(1))
+					' A trailing "//" remark is cut off the value, measured from the last "//", unless
+					' that stands inside an ASCII item's braces.
 					SlashPos = BINCfgValue.LastIndexOf("//")
-					If SlashPos >= 0 Then
+					If SlashPos > BINCfgValue.LastIndexOf("}") Then
 						BINCfgValue = Trim(Microsoft.VisualBasic.Left(BINCfgValue, SlashPos))
 					End If
 					Select Case BINCfgName
@@ -171,12 +175,12 @@ Partial Public Class frmAsciiHex
 								chkboxBINSizeCountFrom1.Checked = True
 							End If
 						Case "%ConfigItem"
-							' Fields are split on commas, so a comma inside a name or ASCII data
-							' shifts the fields. Text after the third field is dropped.
+							' Fields are split on commas, and the data field takes the rest of the
+							' line, so only a comma inside a name shifts the fields.
 							lvBinHeader.Items.Add(Trim(BINCfgValue.Split(","c)(0)))
 							HeaderItemNum = lvBinHeader.Items.Count - 1
 							lvBinHeader.Items.Item(HeaderItemNum).SubItems.Add(Trim(BINCfgValue.Split(","c)(1)))
-							lvBinHeader.Items.Item(HeaderItemNum).SubItems.Add(Trim(BINCfgValue.Split(","c)(2)))
+							lvBinHeader.Items.Item(HeaderItemNum).SubItems.Add(Trim(BINCfgValue.Split({","c}, 3)(2)))
 					End Select
 				End If
 			Catch ex As Exception
@@ -197,13 +201,16 @@ Partial Public Class frmAsciiHex
 		TmpItem = ItemStr.Replace("{", "")
 		TmpItem = TmpItem.Replace("}", "")
 		TmpItem = TmpItem.Replace("@", "")
-		txtBINItemData.Text = TmpItem
-		' Setting an option fires its CheckedChanged handler. For segment types that handler
-		' rewrites the box with the same label the data already carried. The ASCII and Hex/BCD
-		' handlers keep the text set above.
+		' Setting an option fires its CheckedChanged handler and that of the option it replaces,
+		' which rewrite or clear the box, so the text goes in after the option. ASCII and checksum
+		' data lose only their outer marks.
 		BINCfgName = Mid(ItemStr, 1, 1)
 		If BINCfgName = "{" Then
+			TmpItem = Mid(ItemStr, 2, Len(ItemStr) - 2)
 			optBinAscii.Checked = True
+		ElseIf BINCfgName = "(" Then
+			TmpItem = Trim(Mid(ItemStr, 2, Len(ItemStr) - 2))
+			optCheckSums.Checked = True
 		ElseIf BINCfgName = "@" Then
 			If ItemStr = "@No. Of Segment" Then
 				optBinSegCount.Checked = True
@@ -215,6 +222,7 @@ Partial Public Class frmAsciiHex
 		Else
 			optBinHex_BCD.Checked = True
 		End If
+		txtBINItemData.Text = TmpItem
 
 	End Sub
 

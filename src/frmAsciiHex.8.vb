@@ -261,10 +261,13 @@ Partial Public Class frmAsciiHex
                 S_Temp = "Cannot find Segment file: " & SegFileName & vbCrLf
                 S_Temp = S_Temp & "Please rebuild the Segment Data file!" & vbCrLf
                 S_Temp = S_Temp & "Operation Aborted !" & vbCrLf & vbCrLf
-                S_Temp = "找不到细分文件: " & SegFileName & vbCrLf
+                S_Temp = S_Temp & "找不到细分文件: " & SegFileName & vbCrLf
                 S_Temp = S_Temp & "请重建细分数据文件!" & vbCrLf
                 S_Temp = S_Temp & "行动取消 !" & vbCrLf
                 MsgBox(S_Temp, MsgBoxStyle.OkOnly Or MsgBoxStyle.Critical, "Warning 警告")
+                BINFilePtr.Close()
+                NoHeaderFilePtr.Close()
+                File.Delete(NoHeaderFN)
                 Exit Sub
             Else
                 SetAttr(SegFileName, FileAttribute.Normal)

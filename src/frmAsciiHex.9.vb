@@ -76,7 +76,7 @@ Partial Public Class frmAsciiHex
                     TmpStr = "Cannot find Segment file: " & FnSegDat & vbCrLf
                     TmpStr = TmpStr & "Please rebuild the Segment Data file!" & vbCrLf
                     TmpStr = TmpStr & "Operation Aborted !" & vbCrLf & vbCrLf
-                    TmpStr = "找不到细分文件: " & FnSegDat & vbCrLf
+                    TmpStr = TmpStr & "找不到细分文件: " & FnSegDat & vbCrLf
                     TmpStr = TmpStr & "请重建细分数据文件!" & vbCrLf
                     TmpStr = TmpStr & "行动取消 !" & vbCrLf
                     MsgBox(TmpStr, MsgBoxStyle.Critical, "Warning 警告")

@@ -74,6 +74,11 @@ Public Class BinTests
         Assert.Contains("Hex-BCD bytes is less than 2 bytes!", Add(f, f.optBinHex_BCD, "ID", "2", "12"))
         Assert.Contains("Ascii bytes is more than 2 bytes!", Add(f, f.optBinAscii, "NAME", "2", "ABC"))
         Assert.Contains("Checksums bytes is less than 2 bytes!", Add(f, f.optCheckSums, "SUM", "2", "12"))
+        Assert.Contains("Please enter the Byte length as a number!", Add(f, f.optBinHex_BCD, "ID", "x", "12"))
+        f.lvBinHeader.Items(0).Selected = True
+        f.txtBINItemByteLen.Text = "-1"
+        Assert.Contains("Please enter the Byte length as a number!", Click(f.btnBINItemUpdate))
+        Assert.Equal("DCID|123|", Rows(f)(0))
         Assert.Equal(1, f.lvBinHeader.Items.Count)
         Add(f, f.optBinHex_BCD, "ID", "1", "12")
         Assert.Contains(Click(f.btnGenBIN), Function(t) t IsNot Nothing AndAlso t.Contains("Please Load the S19/Hex data file !"))
@@ -91,6 +96,8 @@ Public Class BinTests
     Public Sub HeaderTypedInAFreshProgramIsSavedAndLoadsBack()
         Dim f = StartForm()
         f.TabControl1.SelectedTab = f.TabPage2
+        Add(f, f.optCheckSums, "SUM", "2", "1A2B")
+        Click(f.btnBinHeaderMoveUp)
         Add(f, f.optBinHex_BCD, "ID", "2", "12AB")
         Add(f, f.optBinSegCount, "COUNT", "1")
         Dim saved = Rows(f)
@@ -104,6 +111,24 @@ Public Class BinTests
         Assert.Equal(saved, Rows(f))
         Assert.All(f.lvBinHeader.Items.Cast(Of ListViewItem), Sub(r) Assert.True(r.Checked))
         Assert.True(f.chkboxBINSizeCountFrom1.Checked)
+        ' The first item, a checksum, goes into the editor with its kind and updates unchanged.
+        Assert.True(f.optCheckSums.Checked)
+        Assert.Equal("1A2B", f.txtBINItemData.Text)
+        Assert.Empty(Click(f.btnBINItemUpdate))
+        Assert.Equal(saved, Rows(f))
+    End Sub
+
+    <Fact>
+    Public Sub MakeBinWithASegmentFileGoneStopsAndLeavesNoFileOpen()
+        Dim f = LoadApp(StartForm())
+        f.chklistboxSegBIN.SetItemChecked(0, True)
+        Add(f, f.optBinHex_BCD, "ID", "1", "12")
+        IO.File.Delete(IO.Directory.GetFiles(f.TempFolder, "S0 *")(0))
+        Dim dir = NewFolder()
+        Dim outFile = IO.Path.Combine(dir, "out.bin")
+        Assert.Contains(Click(f.btnGenBIN, outFile), Function(t) t IsNot Nothing AndAlso t.Contains("找不到细分文件"))
+        Assert.False(IO.File.Exists(IO.Path.Combine(dir, "NoHeader.tmp")))
+        IO.File.Open(outFile, IO.FileMode.Open, IO.FileAccess.ReadWrite, IO.FileShare.None).Dispose()
     End Sub
 
     <Fact>
