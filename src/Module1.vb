@@ -15,8 +15,8 @@ Module Module1
         WinObject.Title = mFA_sDialogTitle
         WinObject.Filename = mFA_sDialogDefaultFileName
         WinObject.InitialDirectory = mFA_sDialogInitDirectory
-        ' The result is ignored, so Cancel returns the default file name.
-        WinObject.ShowDialog()
+        ' Cancel returns "", which the callers take as no file chosen.
+        If WinObject.ShowDialog() <> DialogResult.OK Then Return ""
 
         Return WinObject.FileName
     End Function

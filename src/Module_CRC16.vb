@@ -7,7 +7,7 @@ Module Module_CRC16
 
 #Region "GEN CRC16 Lookup Table"
 	''' <summary>
-	''' Builds the MSB-first CRC-16 table. An empty polynomial defaults to 1024h. The polynomial and
+	''' Builds the MSB-first CRC-16 table. An empty polynomial defaults to 1021h. The polynomial and
 	''' final XOR text are padded and cut to 4 hex digits, so "21" becomes "0021" and "11021"
 	''' becomes "1021".
 	''' </summary>
@@ -17,7 +17,7 @@ Module Module_CRC16
 		Dim tmpAsc, tmpStr1 As String
 
 		tmpAsc = "" : tmpStr1 = ""
-		If frmAsciiHex.txtboxCRCxxPoly.Text = "" Then frmAsciiHex.txtboxCRCxxPoly.Text = "1024"
+		If frmAsciiHex.txtboxCRCxxPoly.Text = "" Then frmAsciiHex.txtboxCRCxxPoly.Text = "1021"
         tmpAsc = "0000" & UCase(Trim(frmAsciiHex.txtboxFinalCRCxxXor.Text))
         tmpAsc = VB.Right(tmpAsc, 4) : frmAsciiHex.txtboxFinalCRCxxXor.Text = tmpAsc
         'variables conversion
