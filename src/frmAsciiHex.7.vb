@@ -198,9 +198,7 @@ Partial Public Class frmAsciiHex
 		txtBINItemByteLen.Text = lvBinHeader.Items.Item(0).SubItems(1).Text
 
 		ItemStr = lvBinHeader.Items.Item(0).SubItems(2).Text
-		TmpItem = ItemStr.Replace("{", "")
-		TmpItem = TmpItem.Replace("}", "")
-		TmpItem = TmpItem.Replace("@", "")
+		TmpItem = ItemStr.Replace("@", "")
 		' Setting an option fires its CheckedChanged handler and that of the option it replaces,
 		' which rewrite or clear the box, so the text goes in after the option. ASCII and checksum
 		' data lose only their outer marks.
