@@ -1,4 +1,4 @@
-Module Module2
+Module HexConversion
 
     Function DecToHex(ByVal D As Integer, ByVal L As Integer) As String
         Dim H As String

@@ -1,4 +1,4 @@
-Module Module1
+Module FileNameDialog
     ' Get a file name from the user
     ' The WinObject parameter is an object variable whose value is the dialog box
     Public mFA_sDialogTitle, mFA_sDialogFilter As String
