@@ -223,7 +223,7 @@ Partial Public Class frmAsciiHex
 		' Only the low 24 bits index BufferApp. The top byte is the page and is OR'd back after
 		' the copy to form the true end address. For example, 4 bytes at 0x01000010 fill
 		' BufferApp(&H10..&H13), and the end is 0x01000013.
-		ba = iHexStrAddr And &HFFFFFF
+		ba = iHexStrAddr And IHC_nPageRangeMasked
 		For l = 1 To IHC_iHexStrData(0)
 			BufferApp(ba) = IHC_iHexStrData(l)
 			ba = ba + 1

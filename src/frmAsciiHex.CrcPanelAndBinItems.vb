@@ -624,7 +624,7 @@ Partial Public Class frmAsciiHex
 
         tempUInt32 = CRC16_vCalcChksums(RdFN)
         ' Only the low 16 bits are kept, which matches the four-digit X4 format.
-        tempUInt32 = tempUInt32 And &HFFFF
+        tempUInt32 = tempUInt32 And IHC_n64K
         TempStr = "CRC16 Hash: " + tempUInt32.ToString("X4") + "h ("
         TempStr = TempStr + IHC_iProgramAddrLo.ToString("X6") + "h - "
         TempStr = TempStr + IHC_iProgramAddrHi.ToString("X6") + "h)"
@@ -680,9 +680,7 @@ Partial Public Class frmAsciiHex
         Dim NoOfItem As Integer
 
         NoOfItem = chklistboxSegS19.Items.Count - 1
-        ' SetItemCheckState takes a CheckState, where 0 is Unchecked and 1 is Checked, so these
-        ' integers map directly onto those two states.
-        If (boChkStatus) Then ChkStatus = 1 Else ChkStatus = 0
+        If (boChkStatus) Then ChkStatus = CheckState.Checked Else ChkStatus = CheckState.Unchecked
         For ii = 0 To NoOfItem
             chklistboxSegS19.SetItemCheckState(ii, ChkStatus)
         Next

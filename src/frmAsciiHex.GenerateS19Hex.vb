@@ -295,7 +295,7 @@ Partial Public Class frmAsciiHex
         Tcs = 0
         RecType = "00"
 
-        iMaxAddrLen = Convert.ToInt32("FFFF", 16)
+        iMaxAddrLen = IHC_n64K
         RecStartAddr = SAddr And iMaxAddrLen
 
         BytsPerRec = ByteCnt
@@ -640,7 +640,7 @@ Partial Public Class frmAsciiHex
             If ((iStartAddr And &HFFFF0000) = 0) Then
                 sTmp1 = "S903" & iStartAddr.ToString("X4")
                 itmp1 = 3
-            ElseIf ((iStartAddr And &HFF000000) = 0) Then
+            ElseIf ((iStartAddr And IHC_nPageIdxMasked) = 0) Then
                 sTmp1 = "S804" & iStartAddr.ToString("X6")
                 itmp1 = 4
             Else
@@ -723,12 +723,12 @@ Partial Public Class frmAsciiHex
         Tcs = 0
         iAddreLen = 0
         BytsPerRec = ByteCnt
-        RecStartAddr = Convert.ToInt32(Trim(txtEndAddr.Text), 16) And &HFFFFFF
+        RecStartAddr = Convert.ToInt32(Trim(txtEndAddr.Text), 16) And IHC_nPageRangeMasked
         If ((Addr And Convert.ToInt32("FFFF0000", 16)) = 0) Then
             iS19Type = "S1"
             sTmp1 = Addr.ToString("X4")
             iAddreLen = 2
-        ElseIf ((Addr And Convert.ToInt32("FF000000", 16)) = 0) Then
+        ElseIf ((Addr And IHC_nPageIdxMasked) = 0) Then
             iS19Type = "S2"
             sTmp1 = Addr.ToString("X6")
             iAddreLen = 3

@@ -18,12 +18,12 @@ Partial Public Class frmAsciiHex
         Dim IntelHexLeadingByte As Integer
         Dim SegSize, myFileOffSet As Integer
 
-        IntelHexLeadingByte = Convert.ToInt32("FF000000", 16)    ' byte mask - for paging of 16M Bytes memory 
+        IntelHexLeadingByte = IHC_nPageIdxMasked    ' byte mask - for paging of 16M Bytes memory 
         ' The page comes from AddrStart only. The leading byte of AddrEnd is dropped, so both ends
         ' are taken as the same page.
         SegPageHex = AddrStart And IntelHexLeadingByte      ' the leading byte is the page index
-        AddrStart = AddrStart And &HFFFFFF
-        AddrEnd = AddrEnd And &HFFFFFF
+        AddrStart = AddrStart And IHC_nPageRangeMasked
+        AddrEnd = AddrEnd And IHC_nPageRangeMasked
 
         ' Intel Hex files do not overlap for multiple pages, only the leading segment address is required, which is given in S1S/S2/S3
         ' 第一个段落头数据从 S1/S2/S3 行中确定，之后的所有数据（无论它们在哪个页面中，无论跳转在多少个页面上）
@@ -66,7 +66,7 @@ Partial Public Class frmAsciiHex
                 ' Skips the empty run. j stops on the next filled address, which becomes the next
                 ' start, or it passes AddrEnd.
                 Do While j <= AddrEnd
-                    If BufferApp(j And &HFFFFFF) <> IHC_n64K Then ' a filled location starts the next segment
+                    If BufferApp(j And IHC_nPageRangeMasked) <> IHC_n64K Then ' a filled location starts the next segment
                         Exit Do
                     End If
                     j += 1
@@ -436,8 +436,8 @@ Partial Public Class frmAsciiHex
                             ' IHC_iHexStrData(0), a record at FFFFF0h ends at FFFFFFh and is
                             ' accepted. At FFFFF1h it would end at 1000000h and be rejected before
                             ' anything is stored.
-                            DataCounter = (D And &HFFFFFF) + IHC_iHexStrData(0) - 1
-                            If DataCounter > &HFFFFFF Then
+                            DataCounter = (D And IHC_nPageRangeMasked) + IHC_iHexStrData(0) - 1
+                            If DataCounter > IHC_nBufferSize Then
                                 Err = "??? Err: " & MotorolaDataLine & vbCrLf
                                 Err = Err + " - 数据位置溢出页面边界, 请修复并重试" & vbCrLf
                                 Err = Err + " - Data location overrun page boundary; please fix it and retry !" & vbCrLf
@@ -679,12 +679,12 @@ Partial Public Class frmAsciiHex
         PageAddr = SetAddress And IHC_nPageIdxMasked
         ' The page byte is set aside so BufferApp is indexed within the page. It is put back
         ' before IHC_iProgramAddrHi is updated.
-        SetAddress = SetAddress And &HFFFFFF
+        SetAddress = SetAddress And IHC_nPageRangeMasked
         Dim J4 As Integer
         For J4 = 1 To i       ' use i to make the data writing
             ' Bytes below the page boundary are already stored in BufferApp when this error
             ' returns.
-            If SetAddress > &HFFFFFF Then
+            If SetAddress > IHC_nBufferSize Then
                 H1 = "??? Err: " & S19Type & S19Cnt & S19Addr & S19Data & S19CS & vbCrLf
                 H1 = H1 + " - 数据位置溢出页面边界, 请修复并重试" & vbCrLf
                 H1 = H1 + " - Data location overrun page boundary; please fix it and retry !" & vbCrLf
@@ -694,7 +694,7 @@ Partial Public Class frmAsciiHex
                 Exit Function
             End If
 
-            BufferApp(SetAddress And &HFFFFFF) = IHC_iS19StrData(J4)
+            BufferApp(SetAddress And IHC_nPageRangeMasked) = IHC_iS19StrData(J4)
             SetAddress = SetAddress + 1
 
         Next J4

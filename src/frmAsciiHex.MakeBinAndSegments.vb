@@ -479,8 +479,8 @@ Partial Public Class frmAsciiHex
         ' BufferApp is indexed by the low 24 bits only, so &H08001000 reads BufferApp(&H1000),
         ' while the file name keeps the full address. The top byte is the page that the
         ' ICH_vCheckValidPage routines mark.
-        SegStart = SegStart And &HFFFFFF
-        SegEnd = SegEnd And &HFFFFFF
+        SegStart = SegStart And IHC_nPageRangeMasked
+        SegEnd = SegEnd And IHC_nPageRangeMasked
         For k = SegStart To SegEnd Step 1
             RxTx = BufferApp(k) And &HFF
             fp.WriteByte(RxTx)
