@@ -39,7 +39,7 @@ Module Module_CRC16
 				' if (crc & 0x8000) crc = (crc << 1) ^ CRCSeedNormalPolynomial_16;
 				If (tmpci And 32768) <> 0 Then
 					' Bit 16 is masked off before the XOR.
-					tmpci = CUInt((tmpci << 1) And 65535) : tmpci = tmpci Xor CRCSeedActive
+					tmpci = (tmpci << 1) And 65535 : tmpci = tmpci Xor CRCSeedActive
 				Else
 					' Bit 15 is clear here, so the value stays below 65536.
 					tmpci = tmpci << 1
@@ -90,7 +90,7 @@ Module Module_CRC16
             Try ' // **** Calculating CRC per byte ****
                 ' The end of the file shows up as OverflowException, when -1 from ReadByte is
                 ' stored in a Byte.
-                ByteSrc = ptrSrc.ReadByte() : TmpI1 = Convert.ToInt32(ByteSrc)
+                ByteSrc = ptrSrc.ReadByte() : TmpI1 = ByteSrc
                 If frmAsciiHex.chkboxReverseDataIn.Checked = True Then
                     TmpI = CRC16_iReverseDatabit8(TmpI1)
                 Else : TmpI = TmpI1

@@ -99,7 +99,7 @@ Module Module_CRC32
             Try ' // **** Calculating CRC per byte ****
                 ' The end of the file shows up as OverflowException, when -1 from ReadByte is
                 ' stored in a Byte.
-                ByteSrc = ptrSrc.ReadByte() : TmpI1 = Convert.ToInt32(ByteSrc)
+                ByteSrc = ptrSrc.ReadByte() : TmpI1 = ByteSrc
                 If frmAsciiHex.chkboxReverseDataIn.Checked = True Then
                     TmpI = CRC32_iReverseDatabit8(TmpI1)
                 Else : TmpI = TmpI1

@@ -43,7 +43,7 @@ Module Module_CRC8
 				If (tmpci And 128) <> 0 Then
 					' Bit 8 is masked off before the XOR, since a UInteger would keep the
 					' shifted-out bit.
-					tmpci = CUInt((tmpci << 1) And 255) : tmpci = tmpci Xor CRCSeedActive
+					tmpci = (tmpci << 1) And 255 : tmpci = tmpci Xor CRCSeedActive
 				Else
 					' Bit 7 is clear here, so the shift stays below 256.
 					tmpci = tmpci << 1
@@ -99,7 +99,7 @@ Module Module_CRC8
             Try ' // **** Calculating CRC per byte ****
                 ' At end of stream ReadByte gives -1, whose conversion to Byte raises
                 ' OverflowException and stops the loop.
-                ByteSrc = ptrSrc.ReadByte() : TmpI1 = Convert.ToInt32(ByteSrc)
+                ByteSrc = ptrSrc.ReadByte() : TmpI1 = ByteSrc
                 If frmAsciiHex.chkboxReverseDataIn.Checked = True Then
                     TmpI = CRC8_iReverseDatabit8(TmpI1)
                 Else : TmpI = TmpI1

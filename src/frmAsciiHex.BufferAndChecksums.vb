@@ -209,9 +209,9 @@ Partial Public Class frmAsciiHex
 		Dim l, ba, iPgIdx As Integer
 		Dim l32Addr, l32AddrLo, l32AddrHi, l32AddrEnd, l32ROMSize As Long
 		
-		l32Addr = Convert.ToInt64(iHexStrAddr) And IHC_l32bitMasked
-		l32AddrLo = Convert.ToInt64(IHC_iProgramAddrLo) And IHC_l32bitMasked
-		l32AddrHi = Convert.ToInt64(IHC_iProgramAddrHi) And IHC_l32bitMasked
+		l32Addr = iHexStrAddr And IHC_l32bitMasked
+		l32AddrLo = IHC_iProgramAddrLo And IHC_l32bitMasked
+		l32AddrHi = IHC_iProgramAddrHi And IHC_l32bitMasked
 		
 		' Records with no data bytes leave the buffer and the address bounds unchanged.
 		If IHC_iHexStrData(0) = 0 Then Exit Sub
@@ -232,8 +232,8 @@ Partial Public Class frmAsciiHex
 		iPgIdx = iHexStrAddr And IHC_nPageIdxMasked
 		ba = ba - 1
 		ba = ba Or iPgIdx
-		l32AddrEnd = Convert.ToInt64(ba) And IHC_l32bitMasked
-		l32ROMSize = Convert.ToInt64(IHC_iROMSizeScan) And IHC_l32bitMasked
+		l32AddrEnd = ba And IHC_l32bitMasked
+		l32ROMSize = IHC_iROMSizeScan And IHC_l32bitMasked
 		If l32ROMSize < l32AddrEnd Then IHC_iROMSizeScan = ba
 		
 		If (l32AddrEnd > l32AddrHi) Then IHC_iProgramAddrHi = ba
@@ -611,10 +611,10 @@ Partial Public Class frmAsciiHex
 		Flag = True
 		Do While (Flag)
 			Try
-				' At end of stream ReadByte returns -1, and CByte(-1) raises OverflowException.
-				' That exception is what actually ends the loop.
-				fileContent = CByte(myFileStream.ReadByte())
-				sChr = Convert.ToInt32(fileContent)
+				' At end of stream ReadByte returns -1, and storing -1 in a Byte raises
+				' OverflowException. That exception is what actually ends the loop.
+				fileContent = myFileStream.ReadByte()
+				sChr = fileContent
 				CSums = CSums + sChr
 				CSums = CSums And &HFFs
 			Catch EEx As IO.EndOfStreamException
@@ -663,10 +663,10 @@ Partial Public Class frmAsciiHex
 						' With Motorola notation the first byte of each pair is the high byte. If
 						' the file length is odd, the second read overflows and the last byte is
 						' left out of the sum.
-						sChr = CByte(myFileStream.ReadByte())
-						sChr2 = CByte(myFileStream.ReadByte())
+						sChr = myFileStream.ReadByte()
+						sChr2 = myFileStream.ReadByte()
 						s2Chr = Convert.ToInt32(sChr) << 8
-						s2Chr = s2Chr + Convert.ToInt32(sChr2)
+						s2Chr = s2Chr + sChr2
 						CSums = CSums + s2Chr
 						CSums = CSums And IHC_n64K
 					Catch EEx As IO.EndOfStreamException
@@ -681,10 +681,10 @@ Partial Public Class frmAsciiHex
 			Else
 				Do While (Flag)
 					Try
-						sChr = CByte(myFileStream.ReadByte())
-						sChr2 = CByte(myFileStream.ReadByte())
+						sChr = myFileStream.ReadByte()
+						sChr2 = myFileStream.ReadByte()
 						s2Chr = Convert.ToInt32(sChr2) << 8
-						s2Chr = s2Chr + Convert.ToInt32(sChr)
+						s2Chr = s2Chr + sChr
 						CSums = CSums + s2Chr
 						CSums = CSums And IHC_n64K
 					Catch EEx As IO.EndOfStreamException

@@ -533,10 +533,10 @@ Partial Public Class frmAsciiHex
             iEndAddr = iSegAddrs(i, 1)
             ' Only the segment's bytes inside StartAddr..EndAddr are written, so each part file of a
             ' split output holds its own range. Addresses are compared as unsigned 32-bit values.
-            lSegLo = Convert.ToInt64(iStartAddr) And IHC_l32bitMasked
-            lSkip = (Convert.ToInt64(StartAddr) And IHC_l32bitMasked) - lSegLo
-            lLeft = (Convert.ToInt64(EndAddr) And IHC_l32bitMasked) - lSegLo + 1
-            If (lLeft <= 0) Or (lSkip > (Convert.ToInt64(iEndAddr) And IHC_l32bitMasked) - lSegLo) Then Continue For
+            lSegLo = iStartAddr And IHC_l32bitMasked
+            lSkip = (StartAddr And IHC_l32bitMasked) - lSegLo
+            lLeft = (EndAddr And IHC_l32bitMasked) - lSegLo + 1
+            If (lLeft <= 0) Or (lSkip > (iEndAddr And IHC_l32bitMasked) - lSegLo) Then Continue For
 
             sDLFN = TempFolder & "\S" & Trim(Str(iSegAddrs(i, 3))) & " " & iStartAddr.ToString("X8") & "-" & iEndAddr.ToString("X8")
 

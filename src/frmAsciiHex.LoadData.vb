@@ -667,9 +667,9 @@ Partial Public Class frmAsciiHex
             Exit Function
         End If
 
-        D = Convert.ToInt64(SetAddress) And IHC_l32bitMasked
-        D2 = Convert.ToInt64(IHC_iProgramAddrLo) And IHC_l32bitMasked
-        D3 = Convert.ToInt64(IHC_iProgramAddrHi) And IHC_l32bitMasked
+        D = SetAddress And IHC_l32bitMasked
+        D2 = IHC_iProgramAddrLo And IHC_l32bitMasked
+        D3 = IHC_iProgramAddrHi And IHC_l32bitMasked
         ' A masked IHC_iProgramAddrLo equal to IHC_l32bitMasked counts as not yet set, so the
         ' first record always sets it.
         If (D < D2) Or D2 = IHC_l32bitMasked Then
@@ -703,7 +703,7 @@ Partial Public Class frmAsciiHex
         SetAddress = SetAddress - 1
 
         SetAddress = SetAddress Or PageAddr
-        D = Convert.ToInt64(SetAddress) And IHC_l32bitMasked
+        D = SetAddress And IHC_l32bitMasked
         If D > D3 Then
             IHC_iProgramAddrHi = SetAddress
         End If

@@ -279,11 +279,11 @@ Partial Public Class frmAsciiHex
                 S_Temp = ""
                 Do
                     Try
-                        ' FileStream.ReadByte returns -1 at end of file, and CByte(-1) raises
-                        ' OverflowException. That exception is what ends this copy, so the inner
-                        ' Do copies the whole segment file and the outer loop runs once per
+                        ' FileStream.ReadByte returns -1 at end of file, and storing -1 in a Byte
+                        ' raises OverflowException. That exception is what ends this copy, so the
+                        ' inner Do copies the whole segment file and the outer loop runs once per
                         ' segment.
-                        RxTx = CByte(fp.ReadByte())
+                        RxTx = fp.ReadByte()
                     Catch ex As System.IO.EndOfStreamException
                         boEndOfData = False
                         Exit Do
@@ -514,7 +514,7 @@ Partial Public Class frmAsciiHex
             Dim SegSizeInByte As Integer
             ' The size is end - start + CountFrom. For example, &H1000-&H10FF gives &H100 with the
             ' box checked and &HFF without it.
-            SegSizeInByte = CInt(SegmentationByHexFileEnd(i) - SegmentationByHexFileStart(i) + CountFrom)
+            SegSizeInByte = SegmentationByHexFileEnd(i) - SegmentationByHexFileStart(i) + CountFrom
             tmp1 = ICH_sByteSizeInDec(SegSizeInByte)
             tmp = tmp & tmp1
             ' The same text goes into both lists, and OutputBINDataToFile parses it back, so its
@@ -548,7 +548,7 @@ Partial Public Class frmAsciiHex
                 Try
                     ' A last line without a trailing LF is still checked once before the loop
                     ' ends.
-                    RxTx = CByte(fp.ReadByte())
+                    RxTx = fp.ReadByte()
                     If RxTx = 10 Then
                         boDoneRx = True
                     ElseIf RxTx <> 13 Then
@@ -585,7 +585,7 @@ Partial Public Class frmAsciiHex
             HexStr = ""
             Do Until boDoneRx
                 Try
-                    RxTx = CByte(fp.ReadByte())
+                    RxTx = fp.ReadByte()
                     If RxTx = 10 Then
                         boDoneRx = True
                     ElseIf RxTx <> 13 Then
@@ -635,7 +635,7 @@ Partial Public Class frmAsciiHex
             HexStr = ""
             Do Until boDoneRx
                 Try
-                    RxTx = CByte(fp.ReadByte())
+                    RxTx = fp.ReadByte()
                     If RxTx = 10 Then
                         boDoneRx = True
                     ElseIf RxTx <> 13 Then
