@@ -14,9 +14,8 @@ Module Module_CRC16
 	Private Sub CRC16_vLoadTableSeed()
 		Dim i, j As Integer
 		Dim tmpci As UInteger
-		Dim tmpAsc, tmpStr1 As String
+		Dim tmpAsc As String
 
-		tmpAsc = "" : tmpStr1 = ""
 		If frmAsciiHex.txtboxCRCxxPoly.Text = "" Then frmAsciiHex.txtboxCRCxxPoly.Text = "1021"
         tmpAsc = "0000" & UCase(Trim(frmAsciiHex.txtboxFinalCRCxxXor.Text))
         tmpAsc = VB.Right(tmpAsc, 4) : frmAsciiHex.txtboxFinalCRCxxXor.Text = tmpAsc
@@ -84,9 +83,7 @@ Module Module_CRC16
 		frmAsciiHex.txtboxInitValue.Text = tmpaxc : u16CRC = Convert.ToUInt32(tmpaxc, 16)
 		CRC16_vInit() : BoEOF = True
 		ptrSrc = New System.IO.FileStream(RdFN, System.IO.FileMode.Open, System.IO.FileAccess.Read)
-		BoEOF = True
         Do While (BoEOF = True)
-            tmpaxc = ""
             Try ' // **** Calculating CRC per byte ****
                 ' The end of the file shows up as OverflowException, when -1 from ReadByte is
                 ' stored in a Byte.

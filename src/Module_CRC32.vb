@@ -15,9 +15,8 @@ Module Module_CRC32
     Private Sub CRC32_vLoadTableSeed()
         Dim i, j As Integer
         Dim tmpci As UInteger
-        Dim tmpAsc, tmpStr1 As String
+        Dim tmpAsc As String
 
-        tmpAsc = "" : tmpStr1 = ""
         If frmAsciiHex.txtboxCRCxxPoly.Text = "" Then frmAsciiHex.txtboxCRCxxPoly.Text = "04C11DB7"
         tmpAsc = "00000000" & UCase(Trim(frmAsciiHex.txtboxFinalCRCxxXor.Text))
         tmpAsc = VB.Right(tmpAsc, 8) : frmAsciiHex.txtboxFinalCRCxxXor.Text = tmpAsc
@@ -85,7 +84,6 @@ Module Module_CRC32
 		frmAsciiHex.txtboxInitValue.Text = tmpaxc : u32CRC = Convert.ToUInt32(tmpaxc, 16)
 		CRC32_vInit() : BoEOF = True
 		ptrSrc = New System.IO.FileStream(RdFN, System.IO.FileMode.Open, System.IO.FileAccess.Read)
-		BoEOF = True
 		' // **** Calculating CRC per byte (Normal) ****
 		' unsigned char *pu8Buff= Some_Pointer_To_Your_Data;
 		' for (i=0; i<BuffLength; i++)
@@ -95,7 +93,6 @@ Module Module_CRC32
 		'   u32CRC = TmpI1 ^ TmpI2; u32CRC &= 0xffffffff;
 		' }
         Do While (BoEOF = True)
-            tmpaxc = ""
             Try ' // **** Calculating CRC per byte ****
                 ' The end of the file shows up as OverflowException, when -1 from ReadByte is
                 ' stored in a Byte.

@@ -18,9 +18,8 @@ Module Module_CRC8
 	Private Sub CRC8_vLoadTableSeed()
 		Dim i, j As Integer
 		Dim tmpci As UInteger
-		Dim tmpAsc, tmpStr1 As String
+		Dim tmpAsc As String
 
-		tmpAsc = "" : tmpStr1 = ""
 		If frmAsciiHex.txtboxCRCxxPoly.Text = "" Then frmAsciiHex.txtboxCRCxxPoly.Text = "07"
 		tmpAsc = "00" & UCase(Trim(frmAsciiHex.txtboxFinalCRCxxXor.Text))
         tmpAsc = VB.Right(tmpAsc, 2) : frmAsciiHex.txtboxFinalCRCxxXor.Text = tmpAsc
@@ -93,9 +92,7 @@ Module Module_CRC8
 		' load.
 		CRC8_vInit() : BoEOF = True
 		ptrSrc = New System.IO.FileStream(RdFN, System.IO.FileMode.Open, System.IO.FileAccess.Read)
-		BoEOF = True
         Do While (BoEOF = True)
-            tmpaxc = ""
             Try ' // **** Calculating CRC per byte ****
                 ' At end of stream ReadByte gives -1, whose conversion to Byte raises
                 ' OverflowException and stops the loop.

@@ -134,10 +134,9 @@ Partial Public Class frmAsciiHex
 		Dim SlashPos As Integer, sReader As StreamReader
 		Dim IsBinHd As Boolean = False, HeaderItemNum As Integer = 0
 		If BinConfigFN = "" Then Exit Sub
-		ItemStr = BinConfigFN
 		' Loading replaces the current layout rather than appending to it.
 		BinHeaderClearAll()
-		FN_BINFmt = ItemStr
+		FN_BINFmt = BinConfigFN
 		SlashPos = FN_BINFmt.LastIndexOf(Path.DirectorySeparatorChar)
 		BINFmtDir = Trim(Microsoft.VisualBasic.Left(FN_BINFmt, SlashPos))
 		sReader = New StreamReader(FN_BINFmt)
@@ -228,7 +227,6 @@ Partial Public Class frmAsciiHex
 		Dim BinHaderConfigf As StreamWriter, ItemStr As String, FnStr As String = ""
 		Dim SlashPos As Integer, HeaderItemNum As Integer, ItemIdx As Integer
 		Dim HeaderItemName As String, HeaderItemByteLen As String, HeaderItemData As String
-		Dim IsBinHd As Boolean = False
 		If BINFmtDir = "" Then BINFmtDir = CurDir()
 		' Adding 1 turns a missing backslash (-1) into 0, so a bare name is kept whole. The dialog
 		' is offered only the file name part.

@@ -597,25 +597,22 @@ Partial Public Class frmAsciiHex
 	End Function
 		
 	Private Function AddCSums8bitSum(ByVal RdFN As String) As Integer
-		Dim CSums, sChr As Integer
+		Dim CSums As Integer
 		Dim myFileStream As FileStream
 		Dim fileContent As Byte
 		Dim Flag As Boolean
 		
 		CSums = 0
-		sChr = 0
 		Flag = True
 		
 		myFileStream = New FileStream(RdFN, FileMode.Open, FileAccess.Read)
 		
-		Flag = True
 		Do While (Flag)
 			Try
 				' At end of stream ReadByte returns -1, and storing -1 in a Byte raises
 				' OverflowException. That exception is what actually ends the loop.
 				fileContent = myFileStream.ReadByte()
-				sChr = fileContent
-				CSums = CSums + sChr
+				CSums = CSums + fileContent
 				CSums = CSums And &HFFs
 			Catch EEx As IO.EndOfStreamException
 				Flag = False
@@ -650,12 +647,10 @@ Partial Public Class frmAsciiHex
 		Dim Flag As Boolean
 		
 		CSums = 0
-		s2Chr = 0
 		Flag = True
 		
 		myFileStream = New FileStream(RdFN, FileMode.Open, FileAccess.Read)
 		
-		Flag = True
 		Do While (Flag)
 			If (chkboxMotorolaNotation.Checked = True) Then
 				Do While (Flag)
@@ -714,13 +709,9 @@ Partial Public Class frmAsciiHex
 	End Function
 	
 	Private Function AddCSumsCRC8(ByVal RdFN As String) As Integer
-		Dim sCount As Integer
-		Dim sChr As Integer
 		Dim CRC As UInteger
 		Dim S As String
 		
-		sCount = 0
-		sChr = 0
 		CRC = CRC8_vCalcChksums(RdFN)
 		CRC = CRC And &HFFUL
 		S = CRC.ToString("X2")
@@ -728,13 +719,9 @@ Partial Public Class frmAsciiHex
 	End Function
 	
 	Private Function AddCSumsCRC16(ByVal RdFN As String) As Integer
-		Dim sCount As Integer
-		Dim sChr As Integer
 		Dim CRC As UInteger
 		Dim S As String
 		
-		sCount = 0
-		sChr = 0
 		CRC = CRC16_vCalcChksums(RdFN)
 		CRC = CRC And &HFFFFUL
 		S = CRC.ToString("X4")
@@ -742,13 +729,9 @@ Partial Public Class frmAsciiHex
 	End Function
 	
 	Private Function AddCSumsCRC32(ByVal RdFN As String) As Integer
-		Dim sCount As Integer
-		Dim sChr As Integer
 		Dim CRC As UInteger
 		Dim S As String
 		
-		sCount = 0
-		sChr = 0
 		CRC = CRC32_vCalcChksums(RdFN)
 		S = CRC.ToString("X8")
 		' With base 16, Convert.ToInt32 reads values of 0x80000000 and above as negative numbers.

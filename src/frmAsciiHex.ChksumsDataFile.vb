@@ -19,10 +19,9 @@ Partial Public Class frmAsciiHex
 		Dim ArrC1(), FnSegDat As String
 		Dim SegTbl(,) As Integer
 		Dim ChkByte(4) As Byte
-		Dim bo, BoEOF As Boolean
+		Dim BoEOF As Boolean
 
 		BuildChksumsDataFile = False
-		bo = False
 		TmpJ = 0
 		' One row per checked item, rows 0 to 50. The columns are low address, high address, size
 		' and list index.
@@ -87,7 +86,6 @@ Partial Public Class frmAsciiHex
 
                 BoEOF = True
 				Do While BoEOF = True
-					TmpStr = ""
 					Try
 						' ReadByte returns -1 at end of stream. Storing -1 in a Byte raises
 						' OverflowException, and that is what ends the loop.

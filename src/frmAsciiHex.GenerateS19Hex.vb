@@ -28,19 +28,17 @@ Partial Public Class frmAsciiHex
         Dim msgStr As String
         Dim iStartAddr As Integer, iEndAddr As Integer
         Dim i As Integer, itmp1 As Integer, itmp2 As Integer
-        Dim iCSum As Integer, iChkSum As Integer, Addr As Integer
+        Dim iCSum As Integer, iChkSum As Integer
         Dim sOutFN As String, sAppHeaderKey As String, sYY As String, sMM As String, sDD As String
         Dim iYear As Integer, iDay As Integer, iMonth As Integer, iSegmntCnt As Integer
         ' Rows 0 to 50. Column 0 holds the start address (or -1), 1 the second address from the
         ' item text, 2 the Size value, and 3 the list index. A list of more than 51 items overruns
         ' it.
-        Dim iSegAddrs(50, 3) As Integer, iByteArray(4) As Byte, iBytesPerRec As Integer
+        Dim iSegAddrs(50, 3) As Integer, iBytesPerRec As Integer
         Dim sHdr As String, sDLFN As String, iSAddr As Integer
         Dim sTmp1 As String, sData As String, iSegStartIndx As Integer
         Dim sTmp2 As String, sSegStartAddr As String, sSegEndAddr As String
 
-        iCSum = 0
-        itmp1 = 0
         ' 32 or 24 bytes per record per the option buttons, 16 when neither is checked.
         If (opt32Byte.Checked = True) Then
             iBytesPerRec = 32
@@ -103,9 +101,7 @@ Partial Public Class frmAsciiHex
         sDD = Microsoft.VisualBasic.Right("0" & Trim(Str(iDay)), 2)
         sAppHeaderKey = "V" & sYY & sMM & sDD & "01 "
 
-        sDLFN = ControlChars.CrLf
         sOutFN = sAppHeaderKey & FN_Load
-        sHdr = WorkAppDir & "\" & sOutFN
         FN_CrlRead = WorkAppDir & "\" & FN_Load & ".crl"
         SaveFileDialog1.Filter = "Intel Hex (*.Hex)|*.Hex|All Files|*.*"
         SaveFileDialog1.Title = "Save Intel Hex File"
@@ -115,7 +111,6 @@ Partial Public Class frmAsciiHex
 
             sHdr = SaveFileDialog1.FileName
             FN_CrlWrite = sHdr & ".crl"
-            i = Len(sHdr) - 12
 
             ' Opening in Output mode and closing again creates or empties the file. Binary mode
             ' alone would overwrite in place and leave the tail of a longer earlier file.
@@ -195,7 +190,6 @@ Partial Public Class frmAsciiHex
                 iCSum = 0
                 While blkWasCompleted
 
-                    sTmp1 = ""
                     Try
                         ' ReadByte returns -1 at end of stream. Storing -1 in a Byte raises
                         ' OverflowException, so the catch below is the normal way out of this
@@ -291,12 +285,11 @@ Partial Public Class frmAsciiHex
     Private Function FEM_vGenIntelHexStringApp(ByVal SAddr As Integer, ByVal ByteCnt As Integer, ByVal HexStr As String, ByVal CSum As Integer) As String
 
         Dim TmpHexStr As String, Tcs As Integer, BytsPerRec As Integer, ChkSum As Integer, RecType As String
-        Dim RecStartAddr As Integer, iMaxAddrLen As Integer
+        Dim RecStartAddr As Integer
         Tcs = 0
         RecType = "00"
 
-        iMaxAddrLen = IHC_n64K
-        RecStartAddr = SAddr And iMaxAddrLen
+        RecStartAddr = SAddr And IHC_n64K
 
         BytsPerRec = ByteCnt
         Tcs = Tcs + BytsPerRec And &HFF
@@ -344,9 +337,9 @@ Partial Public Class frmAsciiHex
     Private Sub IHC_vGenerateSeqS19Hex(ByVal iBlkSize As Integer)
 
         Dim iStartAddr As Integer, iEndAddr As Integer
-        Dim sTmpFN As String, sDLFN As String
+        Dim sDLFN As String
         Dim sAppHeaderKey As String, sYY As String, sMM As String, sDD As String
-        Dim i As Integer, iDay As Integer, iMonth As Integer, iYear As Integer
+        Dim iDay As Integer, iMonth As Integer, iYear As Integer
         Dim sTmp As String, itmp As Integer
 
         ' If no file is loaded, bypass this.
@@ -386,13 +379,11 @@ Partial Public Class frmAsciiHex
         sDD = Microsoft.VisualBasic.Right("0" & Trim(Str(iDay)), 2)
         sAppHeaderKey = "V" & sYY & sMM & sDD & "01 "
 
-        sTmpFN = ControlChars.CrLf
         If (chkboxAddChecksums.Checked = False) Then
             sDLFN = sAppHeaderKey & FN_Load & ".s19"
         Else
             sDLFN = sAppHeaderKey & FN_Load & " chksums.s19"
         End If
-        sTmpFN = WorkAppDir & "\" & sDLFN
         FN_CrlRead = WorkAppDir & "\" & FN_Load & ".crl"
 
         SaveFileDialog1.Filter = "S-Record (*.S19)|*.S19|All Files|*.*"
@@ -403,7 +394,6 @@ Partial Public Class frmAsciiHex
 
             sDLFN = SaveFileDialog1.FileName
             FN_CrlWrite = sDLFN & ".crl"
-            i = Len(sDLFN) - 12
 
             If (chkboxSplitFileOut.Checked) Then
                 Dim iFileIndx As Integer, iTotalFiles As Integer, iS19StartAddr As Integer
@@ -446,21 +436,15 @@ Partial Public Class frmAsciiHex
 
         Dim blkWasCompleted As Boolean, msgStr As String
         Dim iStartAddr As Integer, iEndAddr As Integer
-        Dim i As Integer, itmp1 As Integer, itmp2 As Integer, itmp3 As Integer
+        Dim i As Integer, itmp1 As Integer, itmp2 As Integer
         Dim iSegmntCnt As Integer, iSegAddrs(,) As Integer, iBytesPerRec As Integer
-        Dim sHdr As String, sDLFN As String, iSAddr As Integer
+        Dim sDLFN As String
         Dim sTmp1 As String, sData As String, iSegStartIndx As Integer, sTmp2 As String
         Dim sSegStartAddr As String, sSegEndAddr As String
-        Dim iS19RecCnt As Integer, iS19TotalSize As Integer, iS19CSum As Integer
-        Dim iByteArray() As Byte, lSegLo As Long, lSkip As Long, lLeft As Long
-
-        iStartAddr = StartAddr
-        iEndAddr = EndAddr
-
-        itmp1 = chklistboxSegS19.Items.Count - 1
+        Dim iS19RecCnt As Integer, iS19CSum As Integer
+        Dim lSegLo As Long, lSkip As Long, lLeft As Long
 
         ReDim iSegAddrs(50, 3)
-        ReDim iByteArray(4)
 
         If (opt32Byte.Checked = True) Then
             iBytesPerRec = 32
@@ -569,7 +553,6 @@ Partial Public Class frmAsciiHex
             iS19CSum = 0
             While blkWasCompleted And (fs.Position < lLeft)
 
-                sTmp1 = ""
                 Try
                     ' ReadByte returns -1 at end of stream. Storing -1 in a Byte raises
                     ' OverflowException, and that catch is what ends this loop.
@@ -718,12 +701,9 @@ Partial Public Class frmAsciiHex
     Private Function FEM_vGenS19StringApp(ByVal Addr As Integer, ByVal ByteCnt As Integer, ByVal HexStr As String, ByVal CSum As Integer) As String
 
         Dim TmpHexStr As String, sTmp1 As String
-        Dim Tcs As Integer, BytsPerRec As Integer, ChkSum As Integer, RecType As String
+        Dim Tcs As Integer, BytsPerRec As Integer
         Dim RecStartAddr As Integer, iS19Type As String, iAddreLen As Integer, iByteCnt As Integer
-        Tcs = 0
-        iAddreLen = 0
         BytsPerRec = ByteCnt
-        RecStartAddr = Convert.ToInt32(Trim(txtEndAddr.Text), 16) And IHC_nPageRangeMasked
         If ((Addr And Convert.ToInt32("FFFF0000", 16)) = 0) Then
             iS19Type = "S1"
             sTmp1 = Addr.ToString("X4")

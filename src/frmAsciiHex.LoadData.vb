@@ -15,13 +15,11 @@ Partial Public Class frmAsciiHex
         Dim Tstr1 As String = ""
         Dim Tstr2 As String = ""
         Dim Tstr3 As String = ""
-        Dim IntelHexLeadingByte As Integer
         Dim SegSize, myFileOffSet As Integer
 
-        IntelHexLeadingByte = IHC_nPageIdxMasked    ' byte mask - for paging of 16M Bytes memory 
         ' The page comes from AddrStart only. The leading byte of AddrEnd is dropped, so both ends
         ' are taken as the same page.
-        SegPageHex = AddrStart And IntelHexLeadingByte      ' the leading byte is the page index
+        SegPageHex = AddrStart And IHC_nPageIdxMasked      ' the leading byte is the page index
         AddrStart = AddrStart And IHC_nPageRangeMasked
         AddrEnd = AddrEnd And IHC_nPageRangeMasked
 
@@ -159,7 +157,7 @@ Partial Public Class frmAsciiHex
         Dim B As Byte
         Dim C, D As Integer
         Dim MotorolaDataLine As String
-        Dim T, Tstr0, Tstr1, Tstr4 As String
+        Dim Tstr0, Tstr4 As String
         Dim Err, S19Type, S19Cnt, S19Addr, S19Data, S19Chksum As String
         Dim FileStr As New IO.FileStream(HexFN, IO.FileMode.Open, IO.FileAccess.Read)
         PageIdxError = False
@@ -373,16 +371,14 @@ Partial Public Class frmAsciiHex
 
         ' Now parse string into data fields
         Dim A As Boolean
-        Dim MemoryOverflowFlag As Boolean = False
         IHC_iBufferAppPageIdx = -1
         Dim c As Byte
         Dim D, P As Integer
         Dim MotorolaDataLine As String
-        Dim T, Tstr0, Tstr1, Tstr4 As String
-        Dim Err, S19Type, S19Cnt, S19Addr, S19Data, S19Chksum As String
+        Dim T, Tstr0, Tstr1 As String
+        Dim Err, S19Type As String
         Dim DataCounter As Integer
         Dim FileStr As New IO.FileStream(HexFN, IO.FileMode.Open, IO.FileAccess.Read)
-        MemoryOverflowFlag = False
         IHC_iBufferAppPageIdx = PageIdx
         MotorolaDataLine = ""
         A = True
@@ -573,19 +569,16 @@ Partial Public Class frmAsciiHex
         ' input is an even number Hex String in printable format
         ' example: MotorolaDataLine = "S1260330 0012233445566778899000011223334455667788 AF"
         Dim SetAddress As Integer
-        Dim A As Boolean = False
-        A = True
+        Dim A As Boolean = True
         If (S19Type <> "S1") And (S19Type <> "S2") And (S19Type <> "S3") Then A = False
         If S19Data = "" Then A = False
 
         If A = False Then
             Return ""
         End If
-        Dim Tstr As String
-        Tstr = S19Type + S19Cnt + S19Addr + vbCrLf + vbCrLf
 
 
-        Dim i1, i, j, c As Integer
+        Dim i, j As Integer
         Dim H1 As String
         Dim B1 As Integer
         Dim CheckSumsS19 As Integer

@@ -4,12 +4,9 @@ Partial Public Class frmAsciiHex
     Inherits System.Windows.Forms.Form
 
     Private Sub OutputBINDataToFile()
-        Dim boEndOfData, boFirstData As Boolean
-        boFirstData = False
+        Dim boEndOfData As Boolean
         Dim SegSizeInByte As Integer
         Dim S_Temp, StrBinFileBuff, NewBINFileName As String
-        StrBinFileBuff = ""
-        NewBINFileName = ""
         Dim NoHeaderFN As String
         NoHeaderFN = "NoHeader.tmp"
         Dim BINFilePtr, NoHeaderFilePtr As FileStream
@@ -276,7 +273,6 @@ Partial Public Class frmAsciiHex
             fp = New FileStream(SegFileName, System.IO.FileMode.Open, FileAccess.Read)
             boEndOfData = True
             Do While boEndOfData
-                S_Temp = ""
                 Do
                     Try
                         ' FileStream.ReadByte returns -1 at end of file, and storing -1 in a Byte
@@ -409,9 +405,7 @@ Partial Public Class frmAsciiHex
         txtBINItemByteLen.Text = ChkLen
 
         If BuildChksumsDataFile() = True Then
-            Dim st As String
-            st = GetBinHeaderCSums()
-            txtBINItemData.Text = st
+            txtBINItemData.Text = GetBinHeaderCSums()
         End If
     End Sub
 
@@ -452,9 +446,7 @@ Partial Public Class frmAsciiHex
                 ' current index, but no file is written and the index does not advance. The next
                 ' closed segment overwrites it.
                 If SegmentationByHexFileIdx >= SegmentationByHexFileStart.Length - 2 Then
-                    Dim st As String
-                    st = ">> Warning: Segment record buffer is full, further segment will be ignore !!"
-                    DisplayStr(st)
+                    DisplayStr(">> Warning: Segment record buffer is full, further segment will be ignore !!")
                 Else
                     '--- build the segment S19 file --
                     CreateSegmentDataFile(SegmentationByHexFileIdx, SegmentationCurrentAddrStart, SegmentationCurrentAddrEnd)
