@@ -71,7 +71,7 @@ Module Module_CRC16
 	''' Computes CRC-16 over every byte of RdFN. The init text is normalized to 4 hex digits and
 	''' written back.
 	''' </summary>
-	Function CRC16_vCalcChksums(ByVal RdFN As String) As UInteger
+	Function CRC16_u32CalcChksums(ByVal RdFN As String) As UInteger
 		Dim ptrSrc As System.IO.FileStream
 		Dim BoEOF As Boolean
 		Dim ByteSrc As Byte
@@ -111,7 +111,7 @@ Module Module_CRC16
 		If frmAsciiHex.chkboxRevCRCResultB4Xor.Checked = True Then u16CRC = CRC16_u32ReverseDatabit16(u16CRC)
 		tmpaxc = frmAsciiHex.txtboxFinalCRCxxXor.Text
 		u16CRC = u16CRC Xor Convert.ToUInt32(tmpaxc, 16)
-		CRC16_vCalcChksums = u16CRC
+		CRC16_u32CalcChksums = u16CRC
 	End Function
 
     ''' <summary>

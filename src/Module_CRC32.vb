@@ -72,7 +72,7 @@ Module Module_CRC32
 	''' Computes CRC-32 over every byte of RdFN. The init text is normalized to 8 hex digits and
 	''' written back.
 	''' </summary>
-	Function CRC32_vCalcChksums(ByVal RdFN As String) As UInteger
+	Function CRC32_u32CalcChksums(ByVal RdFN As String) As UInteger
 		Dim ptrSrc As System.IO.FileStream
 		Dim BoEOF As Boolean
 		Dim ByteSrc As Byte
@@ -120,7 +120,7 @@ Module Module_CRC32
 		If frmAsciiHex.chkboxRevCRCResultB4Xor.Checked = True Then u32CRC = CRC32_u32ReverseDatabit32(u32CRC)
 		tmpaxc = frmAsciiHex.txtboxFinalCRCxxXor.Text
 		u32CRC = u32CRC Xor Convert.ToUInt32(tmpaxc, 16)
-		CRC32_vCalcChksums = u32CRC
+		CRC32_u32CalcChksums = u32CRC
 	End Function
 
     ''' <summary>

@@ -12,7 +12,7 @@ Module Module_CRC8
 	''' <summary>
 	''' Builds the MSB-first CRC-8 table from the polynomial box, which defaults to 07h when empty.
 	''' The polynomial and final XOR text are left-padded with zeros and cut to their last 2 hex
-	''' digits, so "7" becomes "07" and "1D7" becomes "D7". CRC8_vCalcChksums reads the final XOR
+	''' digits, so "7" becomes "07" and "1D7" becomes "D7". CRC8_u32CalcChksums reads the final XOR
 	''' text only after this has run.
 	''' </summary>
 	Private Sub CRC8_vLoadTableSeed()
@@ -79,7 +79,7 @@ Module Module_CRC8
 	''' Computes CRC-8 over every byte of RdFN. The init value text is normalized to 2 hex digits
 	''' and written back to its box.
 	''' </summary>
-	Function CRC8_vCalcChksums(ByVal RdFN As String) As UInteger
+	Function CRC8_u32CalcChksums(ByVal RdFN As String) As UInteger
 		Dim ptrSrc As System.IO.FileStream
 		Dim BoEOF As Boolean
 		Dim ByteSrc As Byte
@@ -119,7 +119,7 @@ Module Module_CRC8
 		If frmAsciiHex.chkboxRevCRCResultB4Xor.Checked = True Then u16CRC = CRC8_u32ReverseDatabit8(u16CRC)
 		tmpaxc = frmAsciiHex.txtboxFinalCRCxxXor.Text
 		u16CRC = u16CRC Xor Convert.ToUInt32(tmpaxc, 16)
-		CRC8_vCalcChksums = u16CRC
+		CRC8_u32CalcChksums = u16CRC
 	End Function
 
     ''' <summary>

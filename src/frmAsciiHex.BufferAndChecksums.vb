@@ -140,19 +140,19 @@ Partial Public Class frmAsciiHex
 		Next l
 	End Sub
 	
-	Private Function IHC_vExtractHexStr(ByVal H As String) As String
+	Private Function IHC_sExtractHexStr(ByVal H As String) As String
 		Dim l, H_Addr As Integer
 		Dim H_D, H_C As Integer
 		Dim sE As String
 		
 		If Microsoft.VisualBasic.Left(H, 1) <> ":" Then
-			IHC_vExtractHexStr = "Nil String"
+			IHC_sExtractHexStr = "Nil String"
 			Exit Function
 		End If
 		' The shortest record is 11 characters: ":" plus count(2), address(4), type(2) and
 		' checksum(2) with no data.
 		If Len(H) < 11 Then
-			IHC_vExtractHexStr = False
+			IHC_sExtractHexStr = False
 			Exit Function
 		End If
 		H_D = Val("&H" & Mid(H, 2, 2))
@@ -162,7 +162,7 @@ Partial Public Class frmAsciiHex
 			sE = sE & " - Inorrect Data byte count; please fix it and retry !" & vbCrLf
 			MsgBox(sE, MsgBoxStyle.Critical, "Error")
 			DisplayStr(sE)
-			IHC_vExtractHexStr = sE
+			IHC_sExtractHexStr = sE
 			Exit Function
 		End If
 		
@@ -197,12 +197,12 @@ Partial Public Class frmAsciiHex
 			sE = sE & " - Inorrect Checksums; please fix it and retry !" & vbCrLf
 			MsgBox(sE, MsgBoxStyle.Critical, "Error")
 			DisplayStr(sE)
-			IHC_vExtractHexStr = sE
+			IHC_sExtractHexStr = sE
 			Exit Function
 		End If
 		
 		' An empty string means the record is good. Every other return value is an error text.
-		IHC_vExtractHexStr = ""
+		IHC_sExtractHexStr = ""
 	End Function
 	
 	Private Sub IHC_vFillBufferApp(ByVal iHexStrAddr As Integer)
@@ -712,7 +712,7 @@ Partial Public Class frmAsciiHex
 		Dim CRC As UInteger
 		Dim S As String
 		
-		CRC = CRC8_vCalcChksums(RdFN)
+		CRC = CRC8_u32CalcChksums(RdFN)
 		CRC = CRC And &HFFUL
 		S = CRC.ToString("X2")
 		AddCSumsCRC8 = Convert.ToInt32(S, 16)
@@ -722,7 +722,7 @@ Partial Public Class frmAsciiHex
 		Dim CRC As UInteger
 		Dim S As String
 		
-		CRC = CRC16_vCalcChksums(RdFN)
+		CRC = CRC16_u32CalcChksums(RdFN)
 		CRC = CRC And &HFFFFUL
 		S = CRC.ToString("X4")
 		AddCSumsCRC16 = Convert.ToInt32(S, 16)
@@ -732,7 +732,7 @@ Partial Public Class frmAsciiHex
 		Dim CRC As UInteger
 		Dim S As String
 		
-		CRC = CRC32_vCalcChksums(RdFN)
+		CRC = CRC32_u32CalcChksums(RdFN)
 		S = CRC.ToString("X8")
 		' With base 16, Convert.ToInt32 reads values of 0x80000000 and above as negative numbers.
 		' The bit pattern is kept, so masking with &HFF afterwards still gives the right bytes.

@@ -607,7 +607,7 @@ Partial Public Class frmAsciiHex
         Dim tempUInt32 As UInt32
         Dim TempStr As String
 
-        tempUInt32 = CRC8_vCalcChksums(RdFN)
+        tempUInt32 = CRC8_u32CalcChksums(RdFN)
         ' The CRC-8 routine returns a UInt32, so only the low 8 bits are kept before printing as
         ' exactly two hex digits.
         tempUInt32 = tempUInt32 And &HFF
@@ -622,7 +622,7 @@ Partial Public Class frmAsciiHex
         Dim tempUInt32 As UInt32
         Dim TempStr As String
 
-        tempUInt32 = CRC16_vCalcChksums(RdFN)
+        tempUInt32 = CRC16_u32CalcChksums(RdFN)
         ' Only the low 16 bits are kept, which matches the four-digit X4 format.
         tempUInt32 = tempUInt32 And IHC_n64K
         TempStr = "CRC16 Hash: " + tempUInt32.ToString("X4") + "h ("
@@ -634,7 +634,7 @@ Partial Public Class frmAsciiHex
         Dim tempUInt32 As UInt32
         Dim TempStr As String
 
-        tempUInt32 = CRC32_vCalcChksums(RdFN)
+        tempUInt32 = CRC32_u32CalcChksums(RdFN)
         TempStr = "CRC32 Hash: " + tempUInt32.ToString("X8") + "h ("
         TempStr = TempStr + IHC_iProgramAddrLo.ToString("X6") + "h - "
         TempStr = TempStr + IHC_iProgramAddrHi.ToString("X6") + "h)"

@@ -218,7 +218,7 @@ Partial Public Class frmAsciiHex
                                 FilePut(4, sTmp1 & ControlChars.CrLf)
                             End If
                             ' ': startAddr bytesPerRec HexStr chkSum
-                            sTmp1 = FEM_vGenIntelHexStringApp(iStartAddr, itmp1, sData, (iCSum And &HFF)) & ControlChars.CrLf
+                            sTmp1 = FEM_sGenIntelHexStringApp(iStartAddr, itmp1, sData, (iCSum And &HFF)) & ControlChars.CrLf
                             FilePut(4, sTmp1)
                             ' Advances by a full record, so the trailing short record starts right
                             ' after the last full one.
@@ -252,7 +252,7 @@ Partial Public Class frmAsciiHex
                         FilePut(4, sTmp1 & ControlChars.CrLf)
                     End If
                     ' ': startAddr bytesPerRec HexStr chkSum
-                    sTmp1 = FEM_vGenIntelHexStringApp(iStartAddr, itmp1, sData, (iCSum And &HFF)) & ControlChars.CrLf
+                    sTmp1 = FEM_sGenIntelHexStringApp(iStartAddr, itmp1, sData, (iCSum And &HFF)) & ControlChars.CrLf
                     FilePut(4, sTmp1)
                 End If
                 fs.Close()
@@ -282,7 +282,7 @@ Partial Public Class frmAsciiHex
     ''' preceding type 04 record. The checksum is the two's complement of count, both address bytes
     ''' and CSum: bytes 01 02 at 1234h give 02+12h+34h+03 = 4Bh, checksum B5h.
     ''' </summary>
-    Private Function FEM_vGenIntelHexStringApp(ByVal SAddr As Integer, ByVal ByteCnt As Integer, ByVal HexStr As String, ByVal CSum As Integer) As String
+    Private Function FEM_sGenIntelHexStringApp(ByVal SAddr As Integer, ByVal ByteCnt As Integer, ByVal HexStr As String, ByVal CSum As Integer) As String
 
         Dim TmpHexStr As String, Tcs As Integer, BytsPerRec As Integer, ChkSum As Integer, RecType As String
         Dim RecStartAddr As Integer
@@ -302,7 +302,7 @@ Partial Public Class frmAsciiHex
 
         TmpHexStr = TmpHexStr & DecToHex(ChkSum, 2)
 
-        FEM_vGenIntelHexStringApp = TmpHexStr
+        FEM_sGenIntelHexStringApp = TmpHexStr
 
     End Function
 
@@ -563,7 +563,7 @@ Partial Public Class frmAsciiHex
                     If (itmp1 = iBytesPerRec) Then
                         ' Addresses advance by iBytesPerRec per record. iS19RecCnt counts every
                         ' data record written, for the S5/S6 record.
-                        sTmp1 = FEM_vGenS19StringApp(iStartAddr, itmp1, sData, (iS19CSum And &HFF)) & ControlChars.CrLf
+                        sTmp1 = FEM_sGenS19StringApp(iStartAddr, itmp1, sData, (iS19CSum And &HFF)) & ControlChars.CrLf
                         FilePut(4, sTmp1)
                         iStartAddr = iStartAddr + iBytesPerRec
                         iS19RecCnt = iS19RecCnt + 1
@@ -579,7 +579,7 @@ Partial Public Class frmAsciiHex
                 End Try
             End While
             If (itmp1 <> 0) Then
-                sTmp1 = FEM_vGenS19StringApp(iStartAddr, itmp1, sData, (iS19CSum And &HFF)) & ControlChars.CrLf
+                sTmp1 = FEM_sGenS19StringApp(iStartAddr, itmp1, sData, (iS19CSum And &HFF)) & ControlChars.CrLf
                 FilePut(4, sTmp1)
                 iS19RecCnt = iS19RecCnt + 1
             End If
@@ -698,7 +698,7 @@ Partial Public Class frmAsciiHex
     ''' + 1. The checksum is the ones' complement of count, address bytes and CSum: 01 02 at 1000h
     ''' gives count 05, 05+10h+00+03 = 18h, checksum E7h.
     ''' </summary>
-    Private Function FEM_vGenS19StringApp(ByVal Addr As Integer, ByVal ByteCnt As Integer, ByVal HexStr As String, ByVal CSum As Integer) As String
+    Private Function FEM_sGenS19StringApp(ByVal Addr As Integer, ByVal ByteCnt As Integer, ByVal HexStr As String, ByVal CSum As Integer) As String
 
         Dim TmpHexStr As String, sTmp1 As String
         Dim Tcs As Integer, BytsPerRec As Integer
@@ -739,7 +739,7 @@ Partial Public Class frmAsciiHex
 
         TmpHexStr = iS19Type & DecToHex(iByteCnt, 2) & sTmp1
 
-        FEM_vGenS19StringApp = TmpHexStr
+        FEM_sGenS19StringApp = TmpHexStr
 
     End Function
 

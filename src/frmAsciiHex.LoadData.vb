@@ -409,7 +409,7 @@ Partial Public Class frmAsciiHex
             ' count characters and four address characters.
             S19Type = Mid(MotorolaDataLine, 8, 2)        ' record type
 
-            T = IHC_vExtractHexStr(MotorolaDataLine)
+            T = IHC_sExtractHexStr(MotorolaDataLine)
             ' A result of "Nil String" skips the line. Any other non-empty result ends reading
             ' with that text in RdErr.
             If T <> "Nil String" AndAlso T <> "" Then
