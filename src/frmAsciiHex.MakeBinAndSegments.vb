@@ -6,19 +6,19 @@ Partial Public Class frmAsciiHex
     Private Sub OutputBINDataToFile()
         Dim boEndOfData As Boolean
         Dim SegSizeInByte As Integer
-        Dim S_Temp, StrBinFileBuff, NewBINFileName As String
+        Dim S_Temp, NoHeaderBINFileName, NewBINFileName As String
         Dim NoHeaderFN As String
         NoHeaderFN = "NoHeader.tmp"
         Dim BINFilePtr, NoHeaderFilePtr As FileStream
         Dim i, j, k As Integer
         Dim LenBuf(4) As Byte
-        Dim ItemName, SegStr, EndAddrStr, SegSizeStr, SegFileName As String
+        Dim ItemName, ItemLenStr, FieldStr, SegSizeStr, SegFileName As String
         Dim n, m, p As Integer
         Dim RxTx As Byte
         ' This holds at most 51 segments. The columns are start, end, size and list index.
         Dim SegmentStartEnd(50, 3) As Integer
         Dim NoOfSegment As Integer
-        Dim SegAdddr, SegmentEndAddr As Integer
+        Dim SegAddr, SegmentEndAddr As Integer
 
         If ((Not FN_Load = "") And (chklistboxSegBIN.Items.Count >= 1)) Then
         Else
@@ -49,19 +49,19 @@ Partial Public Class frmAsciiHex
                 ' size after "Size:". The "h" suffixes are stripped, and non-hex text throws.
                 n = InStr(S_Temp, ":") + 1
                 p = InStr(S_Temp, ";") - 1
-                EndAddrStr = Mid(S_Temp, n, (p - n + 1))
-                EndAddrStr = EndAddrStr.Replace("h", "")
+                FieldStr = Mid(S_Temp, n, (p - n + 1))
+                FieldStr = FieldStr.Replace("h", "")
                 Dim StrPart() As String
-                StrPart = EndAddrStr.Split("-"c)
-                SegAdddr = Convert.ToInt32(Trim(StrPart(0)), 16)
+                StrPart = FieldStr.Split("-"c)
+                SegAddr = Convert.ToInt32(Trim(StrPart(0)), 16)
                 SegmentEndAddr = Convert.ToInt32(Trim(StrPart(1)), 16)
                 n = InStr(S_Temp, "Size:") + Len("Size:")
                 p = Len(S_Temp)
-                EndAddrStr = Trim(Mid(S_Temp, n, (p - n + 1)))
-                EndAddrStr = EndAddrStr.Replace("h", "")
-                SegSizeInByte = Convert.ToInt32(EndAddrStr, 16)
+                FieldStr = Trim(Mid(S_Temp, n, (p - n + 1)))
+                FieldStr = FieldStr.Replace("h", "")
+                SegSizeInByte = Convert.ToInt32(FieldStr, 16)
 
-                SegmentStartEnd(NoOfSegment, 0) = SegAdddr
+                SegmentStartEnd(NoOfSegment, 0) = SegAddr
                 SegmentStartEnd(NoOfSegment, 1) = SegmentEndAddr
                 SegmentStartEnd(NoOfSegment, 2) = SegSizeInByte
                 SegmentStartEnd(NoOfSegment, 3) = i
@@ -131,7 +131,7 @@ Partial Public Class frmAsciiHex
 
         i = NewBINFileName.LastIndexOf(".")
         ' For example, "C:\out\app.bin" becomes "C:\out\app (No Header).bin".
-        StrBinFileBuff = Mid(NewBINFileName, 1, i) & " (No Header)" & Mid(NewBINFileName, (i + 1), Len(NewBINFileName) - i)
+        NoHeaderBINFileName = Mid(NewBINFileName, 1, i) & " (No Header)" & Mid(NewBINFileName, (i + 1), Len(NewBINFileName) - i)
 
         ' CreateNew throws on an existing file, hence the delete first.
         If File.Exists(NewBINFileName) Then File.Delete(NewBINFileName)
@@ -146,14 +146,14 @@ Partial Public Class frmAsciiHex
         m = lvBinHeader.Items.Count - 1
 
         ' ## <- and make the 4 byte segment address --
-        Dim iFF_Line01, iFF_Line02, iFF_Line03 As Integer
+        Dim SegCountLen, SegAddrLen, SegSizeLen As Integer
         For i = 0 To m
             If lvBinHeader.Items(i).Checked = True Then
                 ItemName = lvBinHeader.Items(i).SubItems(0).Text
-                SegStr = lvBinHeader.Items(i).SubItems(1).Text
-                EndAddrStr = Trim(lvBinHeader.Items(i).SubItems(2).Text)
-                j = Convert.ToInt32(SegStr)
-                S_Temp = Mid(EndAddrStr, 1, 1)
+                ItemLenStr = lvBinHeader.Items(i).SubItems(1).Text
+                FieldStr = Trim(lvBinHeader.Items(i).SubItems(2).Text)
+                j = Convert.ToInt32(ItemLenStr)
+                S_Temp = Mid(FieldStr, 1, 1)
                 ' The first character of the data decides the form. "{" means text written as
                 ' ASCII bytes after the brace, and "(" means hex pairs after the paren. "@" is a
                 ' placeholder filled in later. Anything else is hex pairs from column 1. The
@@ -162,45 +162,45 @@ Partial Public Class frmAsciiHex
                     j = j + 1
                     ' k runs over characters 2 to length+1. With length 3, "{ABCD" writes "ABC".
                     For k = 2 To j
-                        RxTx = Asc(Mid(EndAddrStr, k, 1))
+                        RxTx = Asc(Mid(FieldStr, k, 1))
                         BINFilePtr.WriteByte(RxTx)
                     Next k
-                    S_Temp = "- " & ItemName & " = " & EndAddrStr & " ; Ascii 长度 Length: " & SegStr
+                    S_Temp = "- " & ItemName & " = " & FieldStr & " ; Ascii 长度 Length: " & ItemLenStr
                     DisplayStr(S_Temp)
                 ElseIf S_Temp = "(" Then
                     j = j * 2
                     ' With length 2, "(1A2B" reads the pairs at columns 2 and 4 and writes bytes
                     ' 1A 2B.
                     For k = 2 To j Step 2
-                        S_Temp = Mid(EndAddrStr, k, 2)
+                        S_Temp = Mid(FieldStr, k, 2)
                         RxTx = Convert.ToByte(S_Temp, 16)
                         BINFilePtr.WriteByte(RxTx)
                     Next k
-                    S_Temp = "- " & ItemName & " = " & EndAddrStr & " ; Checksums 长度 Length: " & SegStr
+                    S_Temp = "- " & ItemName & " = " & FieldStr & " ; Checksums 长度 Length: " & ItemLenStr
                     DisplayStr(S_Temp)
                 ElseIf S_Temp = "@" Then
                     'make the Segment Address & No of segment, which require to skip reading the segment data when generating segment file --
-                    Select Case EndAddrStr
+                    Select Case FieldStr
                         ' Only the byte length is kept here. The value is written after the loop.
-                        Case "@No. Of Segment" : iFF_Line01 = j
-                            S_Temp = "  - " & ItemName & " = " & EndAddrStr & " ; Segment 数点 counts 长度 Length: " & SegStr
+                        Case "@No. Of Segment" : SegCountLen = j
+                            S_Temp = "  - " & ItemName & " = " & FieldStr & " ; Segment 数点 counts 长度 Length: " & ItemLenStr
                             DisplayStr(S_Temp)
-                        Case "@Segment Address" : iFF_Line02 = j
-                            S_Temp = "  - " & ItemName & " = " & EndAddrStr & " ; Segment 地址 Address 长度 Length: " & SegStr
+                        Case "@Segment Address" : SegAddrLen = j
+                            S_Temp = "  - " & ItemName & " = " & FieldStr & " ; Segment 地址 Address 长度 Length: " & ItemLenStr
                             DisplayStr(S_Temp)
-                        Case "@Segment Size" : iFF_Line03 = j
-                            S_Temp = "  - " & ItemName & " = " & EndAddrStr & " ; Segment 大小 Size 长度 Length: " & SegStr
+                        Case "@Segment Size" : SegSizeLen = j
+                            S_Temp = "  - " & ItemName & " = " & FieldStr & " ; Segment 大小 Size 长度 Length: " & ItemLenStr
                             DisplayStr(S_Temp)
                     End Select
                 Else '-- covert into Hex pair --
                     j = j * 2
                     ' With length 2, "1A2B" writes bytes 1A 2B.
                     For k = 1 To j Step 2
-                        S_Temp = Mid(EndAddrStr, k, 2)
+                        S_Temp = Mid(FieldStr, k, 2)
                         RxTx = Convert.ToByte(S_Temp, 16)
                         BINFilePtr.WriteByte(RxTx)
                     Next k
-                    S_Temp = "- " & ItemName & " = " & EndAddrStr & " ; Hex/BCD 长度 Length: " & SegStr
+                    S_Temp = "- " & ItemName & " = " & FieldStr & " ; Hex/BCD 长度 Length: " & ItemLenStr
                     DisplayStr(S_Temp)
                 End If
 
@@ -213,7 +213,7 @@ Partial Public Class frmAsciiHex
         ' after every other checked header item, and then one address/size pair follows per
         ' segment. A length of 0 (item unchecked) writes nothing, and the length must stay within
         ' 0 to 4 to fit LenBuf.
-        For i = iFF_Line01 To 1 Step -1
+        For i = SegCountLen To 1 Step -1
             RxTx = LenBuf(i)
             BINFilePtr.WriteByte(RxTx)
         Next i
@@ -222,25 +222,25 @@ Partial Public Class frmAsciiHex
         'Make the set the "Segment Address & Size  into bin " --
         For j = 0 To NoOfSegment - 1
             'Make the set the "Segment Address  into bin " --
-            SegAdddr = SegmentStartEnd(j, 0)
-            FillLenBuf(LenBuf, SegAdddr)
-            For i = iFF_Line02 To 1 Step -1
+            SegAddr = SegmentStartEnd(j, 0)
+            FillLenBuf(LenBuf, SegAddr)
+            For i = SegAddrLen To 1 Step -1
                 RxTx = LenBuf(i)
                 BINFilePtr.WriteByte(RxTx)
             Next i
             'Make the set the "Segment Size  into bin " --
             SegSizeInByte = SegmentStartEnd(j, 2)
             FillLenBuf(LenBuf, SegSizeInByte)
-            For i = iFF_Line03 To 1 Step -1
+            For i = SegSizeLen To 1 Step -1
                 RxTx = LenBuf(i)
                 BINFilePtr.WriteByte(RxTx)
             Next i
             S_Temp = "* Seg index" & Str(j) & ": 地址 Addr="
-            SegSizeStr = SegAdddr.ToString("X8")
-            SegSizeStr = Microsoft.VisualBasic.Right(SegSizeStr, iFF_Line02 * 2)
+            SegSizeStr = SegAddr.ToString("X8")
+            SegSizeStr = Microsoft.VisualBasic.Right(SegSizeStr, SegAddrLen * 2)
             S_Temp = S_Temp & SegSizeStr & "h, Size="
             SegSizeStr = SegSizeInByte.ToString("X8")
-            SegSizeStr = Microsoft.VisualBasic.Right(SegSizeStr, iFF_Line03 * 2)
+            SegSizeStr = Microsoft.VisualBasic.Right(SegSizeStr, SegSizeLen * 2)
             S_Temp = S_Temp & SegSizeStr & "h"
             DisplayStr(S_Temp)
         Next j
@@ -248,12 +248,12 @@ Partial Public Class frmAsciiHex
         ' Call the segment data according to the order from the Segment data file --
         DisplayStr(ControlChars.CrLf & Space(2) & "------ Segment 数据 Data ------")
         For j = 0 To NoOfSegment - 1
-            SegAdddr = SegmentStartEnd(j, 0)
+            SegAddr = SegmentStartEnd(j, 0)
             SegmentEndAddr = SegmentStartEnd(j, 1)
             ' This must match the name CreateSegmentDataFile gives: TempFolder\S<list index>
             ' <start>-<end>, with 8 hex digits each. Column 3 of SegmentStartEnd holds that list
             ' index.
-            SegFileName = TempFolder & "\S" & Trim(Str(SegmentStartEnd(j, 3))) & " " & SegAdddr.ToString("X8") & "-" & SegmentEndAddr.ToString("X8")
+            SegFileName = TempFolder & "\S" & Trim(Str(SegmentStartEnd(j, 3))) & " " & SegAddr.ToString("X8") & "-" & SegmentEndAddr.ToString("X8")
             If Dir(SegFileName, FileAttribute.Normal) = "" Then
                 S_Temp = "Cannot find Segment file: " & SegFileName & vbCrLf
                 S_Temp = S_Temp & "Please rebuild the Segment Data file!" & vbCrLf
@@ -293,8 +293,8 @@ Partial Public Class frmAsciiHex
                     If chkboxGenNoHeaderBinFile.Checked = True Then NoHeaderFilePtr.WriteByte(RxTx)
                 Loop
                 S_Temp = "* Seg data" & Str(j) & ": "
-                S_Temp = S_Temp & Microsoft.VisualBasic.Right(SegAdddr.ToString("X8"), iFF_Line02 * 2) & "h - "
-                S_Temp = S_Temp & Microsoft.VisualBasic.Right(SegmentEndAddr.ToString("X8"), iFF_Line02 * 2) & "h"
+                S_Temp = S_Temp & Microsoft.VisualBasic.Right(SegAddr.ToString("X8"), SegAddrLen * 2) & "h - "
+                S_Temp = S_Temp & Microsoft.VisualBasic.Right(SegmentEndAddr.ToString("X8"), SegAddrLen * 2) & "h"
                 DisplayStr(S_Temp)
             Loop
             fp.Close()
@@ -305,28 +305,28 @@ Partial Public Class frmAsciiHex
         NoHeaderFilePtr.Close()
 
         If chkboxGenNoHeaderBinFile.Checked = True Then
-            If File.Exists(StrBinFileBuff) Then
-                k = System.IO.File.GetAttributes(StrBinFileBuff)
+            If File.Exists(NoHeaderBINFileName) Then
+                k = System.IO.File.GetAttributes(NoHeaderBINFileName)
                 ' An existing no-header file with ReadOnly, Temporary or Archive set stops the
                 ' run. SetAttributes Normal after the copy lets the next run replace a file made
                 ' here.
                 If ((k And FileAttributes.ReadOnly) = FileAttributes.ReadOnly) _
                     = True Or ((k And FileAttributes.Temporary) = FileAttributes.Temporary) _
                     = True Or ((k And FileAttributes.Archive) = FileAttributes.Archive) = True Then
-                    S_Temp = "文件 File: " & StrBinFileBuff & vbCrLf & vbCrLf
+                    S_Temp = "文件 File: " & NoHeaderBINFileName & vbCrLf & vbCrLf
                     S_Temp = S_Temp & "这文件现时有其它软件运用，请先关闭后重试 !" & vbCrLf & vbCrLf
                     S_Temp = S_Temp & " This file is in use by other program, close the other program and try again !"
                     MsgBox(S_Temp, MsgBoxStyle.Exclamation, "Warning")
                     Exit Sub
                 End If
-                File.Delete(StrBinFileBuff)
+                File.Delete(NoHeaderBINFileName)
             End If
-            FileCopy(NoHeaderFN, StrBinFileBuff)
-            System.IO.File.SetAttributes(StrBinFileBuff, FileAttributes.Normal)
+            FileCopy(NoHeaderFN, NoHeaderBINFileName)
+            System.IO.File.SetAttributes(NoHeaderBINFileName, FileAttributes.Normal)
             FileClose()
             S_Temp = "**** 生成无头文的BIN文件 - Generated No Header BIN File: "
             DisplayStr(S_Temp)
-            S_Temp = "     " & StrBinFileBuff
+            S_Temp = "     " & NoHeaderBINFileName
             DisplayStr(S_Temp)
         End If
         Application.DoEvents()
