@@ -14,9 +14,9 @@ Partial Public Class frmAsciiHex
 		Dim I, TmpJ, J, ChkByteCount As Integer
 		Dim ChkLoAdrs, ChkHiAdrs As Integer
 		Dim TmpStart, TmpEnd As Integer
-		Dim TmpFn, TmpStr As String
+		Dim TmpField, TmpStr As String
 		Dim fpChksumsData As System.IO.FileStream
-		Dim ArrC1(), FnSegDat As String
+		Dim StrPart(), FnSegDat As String
 		Dim SegTbl(,) As Integer
 		Dim ChkByte(4) As Byte
 		Dim BoEOF As Boolean
@@ -32,16 +32,16 @@ Partial Public Class frmAsciiHex
                 'read segment Lo -Addrs
 				TmpStart = InStr(TmpStr, ":") + 1
 				TmpEnd = InStr(TmpStr, ";") - 1
-				TmpFn = Mid(TmpStr, TmpStart, TmpEnd - TmpStart + 1)
-				TmpFn = TmpFn.Replace("h", "")
-				ArrC1 = TmpFn.Split("-"c)
-				ChkLoAdrs = Convert.ToInt32(Trim(ArrC1(0)), 16) : ChkHiAdrs = Convert.ToInt32(Trim(ArrC1(1)), 16)
+				TmpField = Mid(TmpStr, TmpStart, TmpEnd - TmpStart + 1)
+				TmpField = TmpField.Replace("h", "")
+				StrPart = TmpField.Split("-"c)
+				ChkLoAdrs = Convert.ToInt32(Trim(StrPart(0)), 16) : ChkHiAdrs = Convert.ToInt32(Trim(StrPart(1)), 16)
                 'read segment checksums size
 				TmpStart = InStr(TmpStr, "Size:") + Len("Size:")
 				TmpEnd = Len(TmpStr)
-				TmpFn = Trim(Mid(TmpStr, TmpStart, TmpEnd - TmpStart + 1))
-				TmpFn = TmpFn.Replace("h", "")
-				ChkByteCount = Convert.ToInt32(TmpFn, 16)
+				TmpField = Trim(Mid(TmpStr, TmpStart, TmpEnd - TmpStart + 1))
+				TmpField = TmpField.Replace("h", "")
+				ChkByteCount = Convert.ToInt32(TmpField, 16)
 
 				SegTbl(TmpJ, 0) = ChkLoAdrs : SegTbl(TmpJ, 1) = ChkHiAdrs
 				' The list index, not the row, names the segment file below.

@@ -36,8 +36,8 @@ Partial Public Class frmAsciiHex
         ' it.
         Dim iSegAddrs(50, 3) As Integer, iBytesPerRec As Integer
         Dim sHdr As String, sDLFN As String, iSAddr As Integer
-        Dim sTmp1 As String, sData As String, iSegStartIndx As Integer
-        Dim sTmp2 As String, sSegStartAddr As String, sSegEndAddr As String
+        Dim sTmp1 As String, sData As String, iSegEndAddr As Integer
+        Dim sTmp2 As String, sSegRange As String, sSegSize As String
 
         ' 32 or 24 bytes per record per the option buttons, 16 when neither is checked.
         If (opt32Byte.Checked = True) Then
@@ -58,21 +58,20 @@ Partial Public Class frmAsciiHex
                 ' are removed.
                 itmp1 = InStr(sTmp1, ":") + 1
                 itmp2 = InStr(sTmp1, ";") - 1
-                sSegStartAddr = Mid(sTmp1, itmp1, itmp2 - itmp1 + 1)
-                sSegStartAddr = sSegStartAddr.Replace("h", "")
-                Dim sSegAddrData() As String = sSegStartAddr.Split("-"c)
+                sSegRange = Mid(sTmp1, itmp1, itmp2 - itmp1 + 1)
+                sSegRange = sSegRange.Replace("h", "")
+                Dim sSegAddrData() As String = sSegRange.Split("-"c)
                 iStartAddr = Convert.ToInt32(Trim(sSegAddrData(0)), 16)
-                iSegStartIndx = Convert.ToInt32(Trim(sSegAddrData(1)), 16)
+                iSegEndAddr = Convert.ToInt32(Trim(sSegAddrData(1)), 16)
 
                 itmp1 = InStr(sTmp1, "Size:") + Len("Size:")
                 itmp2 = Len(sTmp1)
-                sSegEndAddr = Trim(Mid(sTmp1, itmp1, itmp2 - itmp1 + 1))
-                sSegEndAddr = sSegEndAddr.Replace("h", "")
-                iEndAddr = Convert.ToInt32(sSegEndAddr, 16)
+                sSegSize = Trim(Mid(sTmp1, itmp1, itmp2 - itmp1 + 1))
+                sSegSize = sSegSize.Replace("h", "")
 
                 iSegAddrs(iSegmntCnt, 0) = iStartAddr
-                iSegAddrs(iSegmntCnt, 1) = iSegStartIndx
-                iSegAddrs(iSegmntCnt, 2) = iEndAddr
+                iSegAddrs(iSegmntCnt, 1) = iSegEndAddr
+                iSegAddrs(iSegmntCnt, 2) = Convert.ToInt32(sSegSize, 16)
                 iSegAddrs(iSegmntCnt, 3) = i
             Else
                 iSegAddrs(iSegmntCnt, 0) = -1
@@ -439,8 +438,8 @@ Partial Public Class frmAsciiHex
         Dim i As Integer, itmp1 As Integer, itmp2 As Integer
         Dim iSegmntCnt As Integer, iSegAddrs(,) As Integer, iBytesPerRec As Integer
         Dim sDLFN As String
-        Dim sTmp1 As String, sData As String, iSegStartIndx As Integer, sTmp2 As String
-        Dim sSegStartAddr As String, sSegEndAddr As String
+        Dim sTmp1 As String, sData As String, iSegEndAddr As Integer, sTmp2 As String
+        Dim sSegRange As String, sSegSize As String
         Dim iS19RecCnt As Integer, iS19CSum As Integer
         Dim lSegLo As Long, lSkip As Long, lLeft As Long
 
@@ -462,21 +461,20 @@ Partial Public Class frmAsciiHex
                 sTmp1 = chklistboxSegS19.GetItemText(chklistboxSegS19.Items(i))
                 itmp1 = InStr(sTmp1, ":") + 1
                 itmp2 = InStr(sTmp1, ";") - 1
-                sSegStartAddr = Mid(sTmp1, itmp1, itmp2 - itmp1 + 1)
-                sSegStartAddr = sSegStartAddr.Replace("h", "")
-                Dim sSegAddrData() As String = sSegStartAddr.Split("-"c)
+                sSegRange = Mid(sTmp1, itmp1, itmp2 - itmp1 + 1)
+                sSegRange = sSegRange.Replace("h", "")
+                Dim sSegAddrData() As String = sSegRange.Split("-"c)
                 iStartAddr = Convert.ToInt32(Trim(sSegAddrData(0)), 16)
-                iSegStartIndx = Convert.ToInt32(Trim(sSegAddrData(1)), 16)
+                iSegEndAddr = Convert.ToInt32(Trim(sSegAddrData(1)), 16)
 
                 itmp1 = InStr(sTmp1, "Size:") + Len("Size:")
                 itmp2 = Len(sTmp1)
-                sSegEndAddr = Trim(Mid(sTmp1, itmp1, itmp2 - itmp1 + 1))
-                sSegEndAddr = sSegEndAddr.Replace("h", "")
-                iEndAddr = Convert.ToInt32(sSegEndAddr, 16)
+                sSegSize = Trim(Mid(sTmp1, itmp1, itmp2 - itmp1 + 1))
+                sSegSize = sSegSize.Replace("h", "")
 
                 iSegAddrs(iSegmntCnt, 0) = iStartAddr
-                iSegAddrs(iSegmntCnt, 1) = iSegStartIndx
-                iSegAddrs(iSegmntCnt, 2) = iEndAddr
+                iSegAddrs(iSegmntCnt, 1) = iSegEndAddr
+                iSegAddrs(iSegmntCnt, 2) = Convert.ToInt32(sSegSize, 16)
                 iSegAddrs(iSegmntCnt, 3) = i
             Else
                 iSegAddrs(iSegmntCnt, 0) = -1
