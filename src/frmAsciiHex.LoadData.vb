@@ -374,13 +374,13 @@ Partial Public Class frmAsciiHex
         IHC_iBufferAppPageIdx = -1
         Dim c As Byte
         Dim D, P As Integer
-        Dim MotorolaDataLine As String
+        Dim HexDataLine As String
         Dim T, Tstr0, Tstr1 As String
-        Dim Err, S19Type As String
+        Dim Err, RecType As String
         Dim DataCounter As Integer
         Dim FileStr As New IO.FileStream(HexFN, IO.FileMode.Open, IO.FileAccess.Read)
         IHC_iBufferAppPageIdx = PageIdx
-        MotorolaDataLine = ""
+        HexDataLine = ""
         A = True
         Do While (A = True)
             Tstr0 = ""
@@ -404,12 +404,12 @@ Partial Public Class frmAsciiHex
             End Try
 
             ' have one data line 
-            MotorolaDataLine = Tstr0
+            HexDataLine = Tstr0
             ' In ":LLAAAATT...", characters 8 and 9 are the record type, after the colon, two
             ' count characters and four address characters.
-            S19Type = Mid(MotorolaDataLine, 8, 2)        ' record type
+            RecType = Mid(HexDataLine, 8, 2)        ' record type
 
-            T = IHC_sExtractHexStr(MotorolaDataLine)
+            T = IHC_sExtractHexStr(HexDataLine)
             ' A result of "Nil String" skips the line. Any other non-empty result ends reading
             ' with that text in RdErr.
             If T <> "Nil String" AndAlso T <> "" Then
@@ -418,7 +418,7 @@ Partial Public Class frmAsciiHex
                 Exit Sub
             End If
             If T = "" Then
-                Select Case S19Type   ' read intel hex file record type
+                Select Case RecType   ' read intel hex file record type
                     Case "00" ' data
                         ' A base from a 04 record at or above 8000h is negative, and >> 24 on an
                         ' Integer copies the sign bit. The And 255 keeps only the page byte, e.g.
@@ -434,7 +434,7 @@ Partial Public Class frmAsciiHex
                             ' anything is stored.
                             DataCounter = (D And IHC_nPageRangeMasked) + IHC_iHexStrData(0) - 1
                             If DataCounter > IHC_nBufferSize Then
-                                Err = "??? Err: " & MotorolaDataLine & vbCrLf
+                                Err = "??? Err: " & HexDataLine & vbCrLf
                                 Err = Err + " - 数据位置溢出页面边界, 请修复并重试" & vbCrLf
                                 Err = Err + " - Data location overrun page boundary; please fix it and retry !" & vbCrLf
                                 MsgBox(Err, MsgBoxStyle.Critical, "Error")
@@ -455,36 +455,36 @@ Partial Public Class frmAsciiHex
                         ' Four hex digits with "0" appended give the value × 16, e.g. "1200" gives
                         ' 12000h. The result is at most FFFF0h, so data after a 02 record always
                         ' lands on page 0.
-                        Tstr1 = Mid(MotorolaDataLine, 10, 4) + "0"
+                        Tstr1 = Mid(HexDataLine, 10, 4) + "0"
                         IHC_iHexStrBaseAddr = Convert.ToInt32(Tstr1, 16)
                     Case "03"
                         ' 19 characters are the colon, 8 header characters, 8 address characters
                         ' and 2 checksum characters. Records of any other length are ignored.
-                        If Len(MotorolaDataLine) = 19 Then
-                            Tstr1 = Mid(MotorolaDataLine, 10, 8)     ' Start Address    
+                        If Len(HexDataLine) = 19 Then
+                            Tstr1 = Mid(HexDataLine, 10, 8)     ' Start Address    
                             txtBoxS19StartAddress.Text = Tstr1
                             chkboxInclPCAddr.Checked = True
                         End If
                     Case "04"
-                        Tstr1 = Mid(MotorolaDataLine, 10, 4)
+                        Tstr1 = Mid(HexDataLine, 10, 4)
                         IHC_iHexStrBaseAddr = Convert.ToInt32(Tstr1, 16)
                         ' e.g. "0102" gives 01020000h, which is page 01h. Values from 8000h on
                         ' give a negative Integer.
                         IHC_iHexStrBaseAddr = IHC_iHexStrBaseAddr << 16
                     Case "05"  ' next line after type 04 or byte 32bit S7- ADDRESS  ("007EB3D7")
-                        If Len(MotorolaDataLine) = 19 Then
-                            Tstr1 = Mid(MotorolaDataLine, 10, 8)     ' Start Address    
+                        If Len(HexDataLine) = 19 Then
+                            Tstr1 = Mid(HexDataLine, 10, 8)     ' Start Address    
                             txtBoxS19StartAddress.Text = Tstr1
                             chkboxInclPCAddr.Checked = True
                         End If
                 End Select
             ElseIf Mid(T, 1, 4) = "Err:" Then
                 If T = "Err: Checksums" Then
-                    Err = "Err (Chksums): " & MotorolaDataLine & vbCrLf
+                    Err = "Err (Chksums): " & HexDataLine & vbCrLf
                     Err = Err + "....行动取消 Operation Aborted !" & vbCrLf
                     DisplayStr(Err)
                 ElseIf T = "Err: Length" Then
-                    Err = "Err (Length): " & MotorolaDataLine & vbCrLf
+                    Err = "Err (Length): " & HexDataLine & vbCrLf
                     Err = Err + "....行动取消 Operation Aborted !" & vbCrLf
                     DisplayStr(Err)
                 End If
