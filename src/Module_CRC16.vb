@@ -77,10 +77,10 @@ Module Module_CRC16
 		Dim ByteSrc As Byte
 		' An Integer holds the CRC, and the masks below keep it within 16 bits.
 		Dim u16CRC, TmpI, TmpI1, TmpI2, TmpI3 As Integer
-		Dim tmpaxc As String
+		Dim tmpAsc As String
 		'Init Checksums
-        tmpaxc = frmAsciiHex.txtboxInitValue.Text : tmpaxc = UCase(Trim(tmpaxc)) : tmpaxc = "0000" & tmpaxc : tmpaxc = VB.Right(tmpaxc, 4)
-		frmAsciiHex.txtboxInitValue.Text = tmpaxc : u16CRC = Convert.ToUInt32(tmpaxc, 16)
+        tmpAsc = frmAsciiHex.txtboxInitValue.Text : tmpAsc = UCase(Trim(tmpAsc)) : tmpAsc = "0000" & tmpAsc : tmpAsc = VB.Right(tmpAsc, 4)
+		frmAsciiHex.txtboxInitValue.Text = tmpAsc : u16CRC = Convert.ToUInt32(tmpAsc, 16)
 		CRC16_vInit() : BoEOF = True
 		ptrSrc = New System.IO.FileStream(RdFN, System.IO.FileMode.Open, System.IO.FileAccess.Read)
         Do While (BoEOF = True)
@@ -109,8 +109,8 @@ Module Module_CRC16
         ptrSrc.Close() : ptrSrc.Dispose()
 		' The reversal is applied before the final XOR.
 		If frmAsciiHex.chkboxRevCRCResultB4Xor.Checked = True Then u16CRC = CRC16_u32ReverseDatabit16(u16CRC)
-		tmpaxc = frmAsciiHex.txtboxFinalCRCxxXor.Text
-		u16CRC = u16CRC Xor Convert.ToUInt32(tmpaxc, 16)
+		tmpAsc = frmAsciiHex.txtboxFinalCRCxxXor.Text
+		u16CRC = u16CRC Xor Convert.ToUInt32(tmpAsc, 16)
 		CRC16_u32CalcChksums = u16CRC
 	End Function
 

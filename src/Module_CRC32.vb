@@ -78,10 +78,10 @@ Module Module_CRC32
 		Dim ByteSrc As Byte
 		' UInteger is used so that << 8 discards the top byte without a mask.
 		Dim u32CRC, TmpI, TmpI1, TmpI2, TmpI3 As UInteger
-		Dim tmpaxc As String
+		Dim tmpAsc As String
 		'Init Checksums
-        tmpaxc = frmAsciiHex.txtboxInitValue.Text : tmpaxc = UCase(Trim(tmpaxc)) : tmpaxc = "00000000" & tmpaxc : tmpaxc = VB.Right(tmpaxc, 8)
-		frmAsciiHex.txtboxInitValue.Text = tmpaxc : u32CRC = Convert.ToUInt32(tmpaxc, 16)
+        tmpAsc = frmAsciiHex.txtboxInitValue.Text : tmpAsc = UCase(Trim(tmpAsc)) : tmpAsc = "00000000" & tmpAsc : tmpAsc = VB.Right(tmpAsc, 8)
+		frmAsciiHex.txtboxInitValue.Text = tmpAsc : u32CRC = Convert.ToUInt32(tmpAsc, 16)
 		CRC32_vInit() : BoEOF = True
 		ptrSrc = New System.IO.FileStream(RdFN, System.IO.FileMode.Open, System.IO.FileAccess.Read)
 		' // **** Calculating CRC per byte (Normal) ****
@@ -118,8 +118,8 @@ Module Module_CRC32
 		' With both reverse boxes checked, init and final XOR of FFFFFFFFh and poly 04C11DB7h,
 		' this gives the common reflected CRC-32.
 		If frmAsciiHex.chkboxRevCRCResultB4Xor.Checked = True Then u32CRC = CRC32_u32ReverseDatabit32(u32CRC)
-		tmpaxc = frmAsciiHex.txtboxFinalCRCxxXor.Text
-		u32CRC = u32CRC Xor Convert.ToUInt32(tmpaxc, 16)
+		tmpAsc = frmAsciiHex.txtboxFinalCRCxxXor.Text
+		u32CRC = u32CRC Xor Convert.ToUInt32(tmpAsc, 16)
 		CRC32_u32CalcChksums = u32CRC
 	End Function
 

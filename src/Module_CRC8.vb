@@ -83,11 +83,11 @@ Module Module_CRC8
 		Dim ptrSrc As System.IO.FileStream
 		Dim BoEOF As Boolean
 		Dim ByteSrc As Byte
-		Dim u16CRC, TmpI, TmpI1, TmpI2, TmpI3 As Integer
-		Dim tmpaxc As String
+		Dim u8CRC, TmpI, TmpI1, TmpI2, TmpI3 As Integer
+		Dim tmpAsc As String
 		'Init Checksums
-		tmpaxc = frmAsciiHex.txtboxInitValue.Text : tmpaxc = UCase(Trim(tmpaxc)) : tmpaxc = "00" & tmpaxc : tmpaxc = VB.Right(tmpaxc, 2)
-		frmAsciiHex.txtboxInitValue.Text = tmpaxc : u16CRC = Convert.ToUInt32(tmpaxc, 16)
+		tmpAsc = frmAsciiHex.txtboxInitValue.Text : tmpAsc = UCase(Trim(tmpAsc)) : tmpAsc = "00" & tmpAsc : tmpAsc = VB.Right(tmpAsc, 2)
+		frmAsciiHex.txtboxInitValue.Text = tmpAsc : u8CRC = Convert.ToUInt32(tmpAsc, 16)
 		' The table is rebuilt on every call, so polynomial edits take effect without a separate
 		' load.
 		CRC8_vInit() : BoEOF = True
@@ -103,8 +103,8 @@ Module Module_CRC8
                 End If
                 ' The (TmpI2 << 8) term is cleared by the And 255 below, so the new CRC is the
                 ' table entry at crc Xor byte. Init 00h, byte 01h and poly 07h give 07h.
-                TmpI1 = (u16CRC Xor TmpI) : TmpI1 = TmpI1 And 255 : TmpI2 = u16CRC And 255 : TmpI3 = abCRC8Tab(TmpI1)
-                u16CRC = (TmpI2 << 8) Xor TmpI3 : u16CRC = u16CRC And 255
+                TmpI1 = (u8CRC Xor TmpI) : TmpI1 = TmpI1 And 255 : TmpI2 = u8CRC And 255 : TmpI3 = abCRC8Tab(TmpI1)
+                u8CRC = (TmpI2 << 8) Xor TmpI3 : u8CRC = u8CRC And 255
             Catch ex1 As System.IO.EndOfStreamException
                 BoEOF = False
             Catch ex2 As System.OverflowException
@@ -116,10 +116,10 @@ Module Module_CRC8
         Loop
         ptrSrc.Close() : ptrSrc.Dispose()
 		' The reversal is applied before the final XOR.
-		If frmAsciiHex.chkboxRevCRCResultB4Xor.Checked = True Then u16CRC = CRC8_u32ReverseDatabit8(u16CRC)
-		tmpaxc = frmAsciiHex.txtboxFinalCRCxxXor.Text
-		u16CRC = u16CRC Xor Convert.ToUInt32(tmpaxc, 16)
-		CRC8_u32CalcChksums = u16CRC
+		If frmAsciiHex.chkboxRevCRCResultB4Xor.Checked = True Then u8CRC = CRC8_u32ReverseDatabit8(u8CRC)
+		tmpAsc = frmAsciiHex.txtboxFinalCRCxxXor.Text
+		u8CRC = u8CRC Xor Convert.ToUInt32(tmpAsc, 16)
+		CRC8_u32CalcChksums = u8CRC
 	End Function
 
     ''' <summary>
