@@ -224,7 +224,7 @@ Partial Public Class frmAsciiHex
 	End Sub
 
 	Private Sub btnSaveBinHeaderFile_Click(sender As Object, e As EventArgs) Handles btnSaveBinHeaderFile.Click
-		Dim BinHaderConfigf As StreamWriter, ItemStr As String, FnStr As String = ""
+		Dim BinHeaderConfigFile As StreamWriter, ItemStr As String, FnStr As String = ""
 		Dim SlashPos As Integer, HeaderItemNum As Integer, ItemIdx As Integer
 		Dim HeaderItemName As String, HeaderItemByteLen As String, HeaderItemData As String
 		If BINFmtDir = "" Then BINFmtDir = CurDir()
@@ -240,18 +240,18 @@ Partial Public Class frmAsciiHex
 		If (SaveFileDialog1.ShowDialog() <> Windows.Forms.DialogResult.OK) Then Exit Sub
 
 		FN_BINFmt = SaveFileDialog1.FileName
-		BinHaderConfigf = New StreamWriter(FN_BINFmt)
+		BinHeaderConfigFile = New StreamWriter(FN_BINFmt)
 		ItemStr = "%FileType=WT BIN Header Configuration"
-		BinHaderConfigf.WriteLine(ItemStr)
-		BinHaderConfigf.WriteLine(" ")
+		BinHeaderConfigFile.WriteLine(ItemStr)
+		BinHeaderConfigFile.WriteLine(" ")
 
 		If chkboxBINSizeCountFrom1.Checked Then
 			ItemStr = "%SizeCountFromOne=True"
 		Else
 			ItemStr = "%SizeCountFromOne=False"
 		End If
-		BinHaderConfigf.WriteLine(ItemStr)
-		BinHaderConfigf.WriteLine(" ")
+		BinHeaderConfigFile.WriteLine(ItemStr)
+		BinHeaderConfigFile.WriteLine(" ")
 
 		HeaderItemNum = lvBinHeader.Items.Count - 1
 		For ItemIdx = 0 To HeaderItemNum
@@ -261,10 +261,10 @@ Partial Public Class frmAsciiHex
 			' The name, length and data are joined with commas and read back by splitting on
 			' commas.
 			ItemStr = "%ConfigItem=" + HeaderItemName + "," + HeaderItemByteLen + "," + HeaderItemData
-			BinHaderConfigf.WriteLine(ItemStr)
+			BinHeaderConfigFile.WriteLine(ItemStr)
 		Next
 
-		BinHaderConfigf.Close()
+		BinHeaderConfigFile.Close()
 
 	End Sub
 

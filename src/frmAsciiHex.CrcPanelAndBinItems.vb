@@ -108,7 +108,7 @@ Partial Public Class frmAsciiHex
     Private Sub optChksumsNone_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optChksumsNone.CheckedChanged
         ' Do nothing, No check is selected.
     End Sub
-    Private Sub opt8BitSums_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optChksums8BitSum.CheckedChanged
+    Private Sub optChksums8BitSum_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optChksums8BitSum.CheckedChanged
         panelSumCSum.Visible = True
         panelCRC.Visible = False
         ' The sum panel is shown but only enabled when Form1_boCSumPanelEnabled allows it.
@@ -654,7 +654,7 @@ Partial Public Class frmAsciiHex
         End If
     End Sub
 
-    Private Sub chklistboxSeg_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles chklistboxSegS19.MouseDoubleClick
+    Private Sub chklistboxSegS19_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles chklistboxSegS19.MouseDoubleClick
         Dim NoOfItem As Integer
         Dim ii As Integer
 

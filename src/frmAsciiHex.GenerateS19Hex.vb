@@ -649,11 +649,11 @@ Partial Public Class frmAsciiHex
     ''' </summary>
     Private Function FEM_sGenS19HeaderStr(ByVal H As String) As String
 
-        Dim iChr As Integer, iLSB As Integer, iMSB As Integer, iFN_8_3_Len As Integer
-        Dim iStrLen As Integer, i As Integer, FullHdr As String, iChkSum As Integer, EncodeON As System.Text.Encoding
+        Dim iChr As Integer, iLSB As Integer, iMSB As Integer, iS0ByteCnt As Integer
+        Dim iStrLen As Integer, i As Integer, FullHdr As String, iChkSum As Integer, enc As System.Text.Encoding
         FullHdr = "0000"
-        EncodeON = Encoding.GetEncoding(UnicodeCodePageGB2312)
-        iFN_8_3_Len = 0
+        enc = Encoding.GetEncoding(UnicodeCodePageGB2312)
+        iS0ByteCnt = 0
         H = Trim(H)
         If (H = "") Then
             H = "No Header"
@@ -661,7 +661,7 @@ Partial Public Class frmAsciiHex
         iStrLen = Len(H)
         iChkSum = 0
         For i = 1 To iStrLen
-            Dim c() As Byte = EncodeON.GetBytes(Mid(H, i, 1))
+            Dim c() As Byte = enc.GetBytes(Mid(H, i, 1))
             If UBound(c) = 0 Then
                 iChr = c(0)
             Else
@@ -674,18 +674,18 @@ Partial Public Class frmAsciiHex
                 iMSB = (iChr >> 8) And &HFF
                 iChkSum = (iChkSum + iMSB) And &HFF
                 FullHdr = FullHdr & iMSB.ToString("X2")
-                iFN_8_3_Len = iFN_8_3_Len + 1
+                iS0ByteCnt = iS0ByteCnt + 1
             End If
             iLSB = iChr And &HFF
             iChkSum = (iChkSum + iLSB) And &HFF
             FullHdr = FullHdr & iLSB.ToString("X2")
-            iFN_8_3_Len = iFN_8_3_Len + 1
+            iS0ByteCnt = iS0ByteCnt + 1
         Next i
         ' Adds 2 address bytes and 1 checksum byte to the data length.
-        iFN_8_3_Len = iFN_8_3_Len + 3
-        iChkSum = (iChkSum + iFN_8_3_Len) And &HFF
+        iS0ByteCnt = iS0ByteCnt + 3
+        iChkSum = (iChkSum + iS0ByteCnt) And &HFF
         iChkSum = &HFF - iChkSum
-        FullHdr = "S0" & iFN_8_3_Len.ToString("X2") & FullHdr & iChkSum.ToString("X2")
+        FullHdr = "S0" & iS0ByteCnt.ToString("X2") & FullHdr & iChkSum.ToString("X2")
         FEM_sGenS19HeaderStr = FullHdr
 
     End Function

@@ -15,7 +15,7 @@ Partial Public Class frmAsciiHex
         Dim Tstr1 As String = ""
         Dim Tstr2 As String = ""
         Dim Tstr3 As String = ""
-        Dim SegSize, myFileOffSet As Integer
+        Dim SegSize, CountFrom As Integer
 
         ' The page comes from AddrStart only. The leading byte of AddrEnd is dropped, so both ends
         ' are taken as the same page.
@@ -27,9 +27,9 @@ Partial Public Class frmAsciiHex
         ' 第一个段落头数据从 S1/S2/S3 行中确定，之后的所有数据（无论它们在哪个页面中，无论跳转在多少个页面上）
         ' 都只需将其从前一个数据段的末尾校验下来即可。
         If chkboxBINSizeCountFrom1.Checked = True Then   ' this option will be used from the beginning, so it gives a fix for segment size = 0 or (1+1-1) to display a '0' byte segment
-            myFileOffSet = 1    ' + Size counting supporting the counting from 0 or added '1' byte = dummy byte(s)(0xFF) to offset a '0000' length Intel Hex or S Record or BIN File's segment startup
+            CountFrom = 1    ' + Size counting supporting the counting from 0 or added '1' byte = dummy byte(s)(0xFF) to offset a '0000' length Intel Hex or S Record or BIN File's segment startup
         Else
-            myFileOffSet = 0    ' - size counting always 0
+            CountFrom = 0    ' - size counting always 0
         End If
 
         j = AddrStart
@@ -39,7 +39,7 @@ Partial Public Class frmAsciiHex
                 SegEndAddrHex = j - 1
                 ' Worked numbers: a run from 1000h to 10FFh gives SegSize FFh with offset 0 and
                 ' 100h with offset 1.
-                SegSize = SegEndAddrHex - SegStartAddrHex + myFileOffSet    ' + 1 option will be used from the beginning, so it gives a fix for segment size = 0 or (1+1-1) to display a '0' byte segment
+                SegSize = SegEndAddrHex - SegStartAddrHex + CountFrom    ' + 1 option will be used from the beginning, so it gives a fix for segment size = 0 or (1+1-1) to display a '0' byte segment
                 ' Str puts a space before non-negative numbers and Right keeps two characters, so
                 ' 5 shows as " 5" and 123 shows as "23".
                 Tstr1 = "Seg " + Microsoft.VisualBasic.Right(Space(2) + Str(SegNo), 2) + ": "
@@ -79,7 +79,7 @@ Partial Public Class frmAsciiHex
         Loop
 
         SegEndAddrHex = AddrEnd
-        SegSize = SegEndAddrHex - SegStartAddrHex + myFileOffSet    ' 1 + option will be used from the beginning, so it gives a fix for segment size = 0 or (1+1-1) to display a '0' byte segment
+        SegSize = SegEndAddrHex - SegStartAddrHex + CountFrom    ' 1 + option will be used from the beginning, so it gives a fix for segment size = 0 or (1+1-1) to display a '0' byte segment
         Tstr1 = "Seg " + Microsoft.VisualBasic.Right(Space(2) + Str(SegNo), 2) + ": "
         Tstr1 = Tstr1 + (SegPageHex Or SegStartAddrHex).ToString("X8") + "h - "
         Tstr1 = Tstr1 + (SegPageHex Or SegEndAddrHex).ToString("X8") + "h"
